@@ -30,6 +30,49 @@ Module Module_ReadDevice
 
         End If
     End Sub
+    'Sucht den COM-Port, an dem ein Device auf die ID-Abfrage antwortet
+    Sub Runtime_COM_Search()
+        Dim Reply(15) As Byte
+        Dim Checksum As Integer
+        Dim Ports() As String = System.IO.Ports.SerialPort.GetPortNames()
+
+        Form3.SearchPort.Close()
+        Form3.CommunicatonPort.Close()
+        Form3.ProgressBar1.Maximum = Ports.Length
+        Form3.ProgressBar1.Value = 0
+        For Each PortName As String In Ports
+            Form3.ProgressBar1.Value += 1
+            ' Same line settings as state 2; a port that fails to open or answer is passed over.
+            Try
+                Using Probe As New System.IO.Ports.SerialPort(PortName, 9600, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One)
+                    Probe.WriteTimeout = 500
+                    Probe.ReadTimeout = 500
+                    Probe.Open()
+                    Probe.DiscardInBuffer()
+                    Probe.Write(ReadIDByteArray, 0, ReadIDByteArray.Length)
+                    Dim Count As Integer = 0
+                    While Count < 16
+                        Count += Probe.Read(Reply, Count, 16 - Count)
+                    End While
+                End Using
+            Catch ex As Exception
+                Continue For
+            End Try
+            Checksum = 0
+            For Index As Integer = 2 To 14
+                Checksum += Reply(Index)
+            Next
+            If Reply(0) = &HA5 And Reply(1) = &H5A And Reply(2) = &H10 And (Checksum And &HFF) = Reply(15) Then
+                MyComPort = PortName
+                STATEMACHINE = 2
+                Form3.TimerNoCOM.Stop()
+                SearchMerker = False
+                Form3.ProgressBar1.Visible = False
+                Exit Sub
+            End If
+        Next
+        STATEMACHINE = 16
+    End Sub
     Sub ID_READ_READY() 'Auswerten der Rückmeldung der ID
         Dim Checksum As Integer
 
