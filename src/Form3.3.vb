@@ -58,7 +58,8 @@ Partial Public Class Form3
         If CommunicatonPort.IsOpen Then
             CommunicatonPort.Close()
         End If
-        Application.Exit()
+        ' Application.Exit closes this form again; Mono does not stop that recursion itself.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
     'Programmabbruch Knopf "Exit"
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

@@ -1,0 +1,133 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports SR06LCD_Konfigurationssoftware
+Imports Xunit
+
+''' <summary>
+''' Runs the program as its start does: its entry point on a UI thread, with the launcher's
+''' DataReceived pump, and on request the simulated device on /dev/ttyUSB0. Each run begins with
+''' the shared state of a fresh start. Answers the message boxes the program opens.
+''' </summary>
+Public NotInheritable Class Running
+    Implements IDisposable
+
+    Private Shared ReadOnly Program As Assembly = GetType(Form3).Assembly
+    Public Shared ReadOnly Folder As String = Path.GetDirectoryName(GetType(Running).Assembly.Location)
+    Public Shared ReadOnly Unplugged As String = Path.Combine(Folder, "unplugged")
+    Public ReadOnly Form As Form3
+    Private ReadOnly Ui As Thread
+    Private Device As Process
+    Private ReadOnly Replies As New List(Of String)
+
+    Shared Sub New()
+        Launcher.Launcher.Prepare(Program)
+    End Sub
+
+    ''' <param name="DeviceArguments">device type, firmware and EnOcean ID of the simulated device;
+    ''' Nothing runs the program without a device.</param>
+    Public Sub New(Optional DeviceArguments As String = Nothing)
+        For Each Field As FieldInfo In GetType(Modul_Global).GetFields(BindingFlags.Static Or BindingFlags.Public)
+            Field.SetValue(Nothing, Nothing)
+        Next
+        GetType(Modul_Global).TypeInitializer.Invoke(Nothing, Nothing)
+        If DeviceArguments IsNot Nothing Then PlugIn(DeviceArguments)
+        Ui = New Thread(Sub() Program.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        Ui.SetApartmentState(ApartmentState.STA)
+        Ui.Start()
+        WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible))
+        Form = Application.OpenForms.OfType(Of Form3)().First()
+    End Sub
+
+    ''' <summary>Starts the simulated device behind /dev/ttyUSB0.</summary>
+    Public Sub PlugIn(DeviceArguments As String)
+        File.Delete(Unplugged)
+        Dim Start As New ProcessStartInfo("socat", "PTY,link=/dev/ttyUSB0,raw,echo=0 ""EXEC:mono " & Folder & "/SR06Device.exe " & DeviceArguments & " " & Unplugged & """") With {
+            .UseShellExecute = False, .RedirectStandardError = True}
+        Device = Process.Start(Start)
+        AddHandler Device.ErrorDataReceived, Sub(Sender, E)
+                                                 SyncLock Replies
+                                                     If E.Data IsNot Nothing Then Replies.Add(E.Data)
+                                                 End SyncLock
+                                             End Sub
+        Device.BeginErrorReadLine()
+        WaitFor(Function() File.Exists("/dev/ttyUSB0"))
+    End Sub
+
+    ''' <summary>The last reply of the device to the given command, as hex bytes.</summary>
+    Public Function LastReply(Command As Byte) As Byte()
+        Dim Code As String = "A5-5A-" & Command.ToString("X2") & "-"
+        WaitFor(Function()
+                    SyncLock Replies
+                        Return Replies.Any(Function(Line) Line.StartsWith(Code))
+                    End SyncLock
+                End Function)
+        SyncLock Replies
+            Return Replies.Last(Function(Line) Line.StartsWith(Code)).Split("-"c).Select(Function(Hex) Convert.ToByte(Hex, 16)).ToArray()
+        End SyncLock
+    End Function
+
+    Public Sub ForgetReplies()
+        SyncLock Replies
+            Replies.Clear()
+        End SyncLock
+    End Sub
+
+    ''' <summary>Runs an action on the UI thread, as a click or an entry by a person.</summary>
+    Public Sub Run(Action As Action)
+        Form.Invoke(Action)
+    End Sub
+
+    ''' <summary>Reads a value on the UI thread.</summary>
+    Public Function Read(Of T)(Getter As Func(Of T)) As T
+        Return CType(Form.Invoke(Getter), T)
+    End Function
+
+    Public Shared Sub WaitFor(Condition As Func(Of Boolean), Optional Seconds As Integer = 20)
+        Dim Until As Date = Date.Now.AddSeconds(Seconds)
+        Do Until Condition()
+            If Date.Now > Until Then Throw New TimeoutException("The program did not get there in time")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Waits for a message box, clicks its button with the given text and returns the
+    ''' message.</summary>
+    Public Function Answer(Button As String) As String
+        Dim Box As Form = Nothing
+        WaitFor(Function()
+                    Box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(Open) Open.GetType().Name = "MessageBoxForm")
+                    Return Box IsNot Nothing
+                End Function)
+        Dim Message As String = CStr(Box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Box))
+        Dim Buttons = CType(Box.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Box), Button())
+        Box.Invoke(Sub() Buttons.First(Function(Choice) Choice IsNot Nothing AndAlso Choice.Text = Button).PerformClick())
+        WaitFor(Function() Not Application.OpenForms.Cast(Of Form)().Contains(Box))
+        Return Message
+    End Function
+
+    ''' <summary>Waits for the connect that the program runs on its own and answers its question.
+    ''' </summary>
+    Public Sub Connect(LoadParameters As Boolean)
+        Assert.Equal("Do you want to load the device parameters?", Answer(If(LoadParameters, "Yes", "No")))
+        WaitFor(Function() ReadOutComplete AndAlso (STATEMACHINE = 0 Or STATEMACHINE = 1))
+    End Sub
+
+    Public ReadOnly Property Ended As Boolean
+        Get
+            Return Ui.Join(10000)
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Ui.IsAlive Then
+            Form.BeginInvoke(Sub() Application.Exit())
+            Ui.Join(10000)
+        End If
+        If Device IsNot Nothing AndAlso Not Device.HasExited Then Device.Kill()
+        File.Delete("/dev/ttyUSB0")
+        File.Delete(Unplugged)
+    End Sub
+
+End Class
