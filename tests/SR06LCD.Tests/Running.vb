@@ -16,28 +16,54 @@ Public NotInheritable Class Running
     Private Shared ReadOnly Program As Assembly = GetType(Form3).Assembly
     Public Shared ReadOnly Folder As String = Path.GetDirectoryName(GetType(Running).Assembly.Location)
     Public Shared ReadOnly Unplugged As String = Path.Combine(Folder, "unplugged")
-    Public ReadOnly Form As Form3
-    Private ReadOnly Ui As Thread
+    Public Form As Form3
+    Private Ui As Thread
     Private Device As Process
     Private ReadOnly Replies As New List(Of String)
 
     Shared Sub New()
+        ' The device's error output keeps thread-pool threads reading; the program's background
+        ' worker runs on the same pool and must not wait for a free thread.
+        ThreadPool.SetMinThreads(16, 16)
+        ' Mono posts every background worker's completion to one control, made on the first UI
+        ' thread; each run here has a UI thread of its own that ends with it. Without that context
+        ' the completion runs on the thread pool, which is all the program's handler needs.
+        WindowsFormsSynchronizationContext.AutoInstall = False
         Launcher.Launcher.Prepare(Program)
     End Sub
 
     ''' <param name="DeviceArguments">device type, firmware and EnOcean ID of the simulated device;
     ''' Nothing runs the program without a device.</param>
     Public Sub New(Optional DeviceArguments As String = Nothing)
+        If DeviceArguments IsNot Nothing Then PlugIn(DeviceArguments)
+        Start()
+    End Sub
+
+    Private Sub Start()
         For Each Field As FieldInfo In GetType(Modul_Global).GetFields(BindingFlags.Static Or BindingFlags.Public)
             Field.SetValue(Nothing, Nothing)
         Next
         GetType(Modul_Global).TypeInitializer.Invoke(Nothing, Nothing)
-        If DeviceArguments IsNot Nothing Then PlugIn(DeviceArguments)
         Ui = New Thread(Sub() Program.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
         Ui.SetApartmentState(ApartmentState.STA)
         Ui.Start()
-        WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible))
-        Form = Application.OpenForms.OfType(Of Form3)().First()
+        Dim Previous As Form3 = Form
+        WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible AndAlso Shown IsNot Previous))
+        Form = Application.OpenForms.OfType(Of Form3)().First(Function(Shown) Shown.Visible AndAlso Shown IsNot Previous)
+    End Sub
+
+    ''' <summary>Ends the program and starts it again; the device keeps running.</summary>
+    Public Sub Restart()
+        [End]()
+        Start()
+    End Sub
+
+    Private Sub [End]()
+        If Ui.IsAlive Then Form.BeginInvoke(Sub() Application.Exit())
+        Assert.True(Ended)
+        ' The ended program's device poll would wait on for a timeout that no timer counts any more.
+        Form.BackgroundWorker1.CancelAsync()
+        Thread.Sleep(200)
     End Sub
 
     ''' <summary>Starts the simulated device behind /dev/ttyUSB0.</summary>
@@ -77,6 +103,17 @@ Public NotInheritable Class Running
     ''' <summary>Runs an action on the UI thread, as a click or an entry by a person.</summary>
     Public Sub Run(Action As Action)
         Form.Invoke(Action)
+    End Sub
+
+    ''' <summary>Starts an action on the UI thread without waiting for it, for one that opens a
+    ''' dialog.</summary>
+    Public Sub Begin(Action As Action)
+        Form.BeginInvoke(Action)
+    End Sub
+
+    ''' <summary>Clicks a control that has no PerformClick, such as a picture.</summary>
+    Public Sub Click(Target As Control)
+        Run(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {EventArgs.Empty}))
     End Sub
 
     ''' <summary>Reads a value on the UI thread.</summary>
@@ -121,10 +158,7 @@ Public NotInheritable Class Running
     End Property
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Ui.IsAlive Then
-            Form.BeginInvoke(Sub() Application.Exit())
-            Ui.Join(10000)
-        End If
+        [End]()
         If Device IsNot Nothing AndAlso Not Device.HasExited Then Device.Kill()
         File.Delete("/dev/ttyUSB0")
         File.Delete(Unplugged)
