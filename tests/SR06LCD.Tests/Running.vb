@@ -20,6 +20,7 @@ Public NotInheritable Class Running
     Private Ui As Thread
     Private Device As Process
     Private ReadOnly Replies As New List(Of String)
+    Private Shared ReadOnly Seen As New HashSet(Of Form3)
 
     Shared Sub New()
         ' The device's error output keeps thread-pool threads reading; the program's background
@@ -47,20 +48,24 @@ Public NotInheritable Class Running
         Ui = New Thread(Sub() Program.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
         Ui.SetApartmentState(ApartmentState.STA)
         Ui.Start()
-        Dim Previous As Form3 = Form
-        WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible AndAlso Shown IsNot Previous))
-        Form = Application.OpenForms.OfType(Of Form3)().First(Function(Shown) Shown.Visible AndAlso Shown IsNot Previous)
+        ' An ended run's window can stay listed for a while; the new one is a window not seen before.
+        WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible AndAlso Not Seen.Contains(Shown)))
+        Form = Application.OpenForms.OfType(Of Form3)().First(Function(Shown) Shown.Visible AndAlso Not Seen.Contains(Shown))
+        Seen.Add(Form)
     End Sub
 
     ''' <summary>Ends the program and starts it again; the device keeps running.</summary>
     Public Sub Restart()
         [End]()
+        Assert.False(Ui.IsAlive)
         Start()
     End Sub
 
     Private Sub [End]()
-        If Ui.IsAlive Then Form.BeginInvoke(Sub() Application.Exit())
-        Assert.True(Ended)
+        If Ui.IsAlive Then
+            Form.BeginInvoke(Sub() Form.Close())
+            Ui.Join(10000)
+        End If
         ' The ended program's device poll would wait on for a timeout that no timer counts any more.
         Form.BackgroundWorker1.CancelAsync()
         Thread.Sleep(200)
@@ -142,6 +147,42 @@ Public NotInheritable Class Running
         Box.Invoke(Sub() Buttons.First(Function(Choice) Choice IsNot Nothing AndAlso Choice.Text = Button).PerformClick())
         WaitFor(Function() Not Application.OpenForms.Cast(Of Form)().Contains(Box))
         Return Message
+    End Function
+
+    ''' <summary>Waits for a file dialog of the program, enters the path, confirms it and answers
+    ''' the dialog's own question with the given button.</summary>
+    Public Sub Choose(Dialog As FileDialog, Name As String, Optional Prompt As String = Nothing)
+        WaitForDialog(Dialog)
+        Begin(Sub()
+                  Field(Of ComboBox)(Dialog, "fileNameComboBox").Text = Name
+                  Field(Of Button)(Dialog, "openSaveButton").PerformClick()
+              End Sub)
+        If Prompt IsNot Nothing Then Answer(Prompt)
+        WaitFor(Function() Not DialogShown(Dialog))
+    End Sub
+
+    ''' <summary>Waits for the print dialog and confirms it with the default printer.</summary>
+    Public Sub ConfirmPrint()
+        WaitForDialog(Form.PrintDialog1)
+        Begin(Sub() Field(Of Button)(Form.PrintDialog1, "accept_button").PerformClick())
+        WaitFor(Function() Not DialogShown(Form.PrintDialog1))
+    End Sub
+
+    Private Shared Sub WaitForDialog(Dialog As CommonDialog)
+        WaitFor(Function() DialogShown(Dialog))
+    End Sub
+
+    Private Shared Function DialogShown(Dialog As CommonDialog) As Boolean
+        Dim Shown As Form = Field(Of Form)(Dialog, "form")
+        Return Shown IsNot Nothing AndAlso Shown.Visible
+    End Function
+
+    Private Shared Function Field(Of T)(Owner As Object, Name As String) As T
+        Dim Kind As Type = Owner.GetType()
+        Do While Kind.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic) Is Nothing
+            Kind = Kind.BaseType
+        Loop
+        Return CType(Kind.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Owner), T)
     End Function
 
     ''' <summary>Waits for the connect that the program runs on its own and answers its question.
