@@ -323,7 +323,7 @@ Partial Public Class Form3
         ' When the display turns on only after a key press, the on-state choice is hidden and
         ' reset to setpoint (1). GroupBox1 then moves up into the freed space, at y 150 instead of
         ' 210.
-        If ComboBox_DSP_State.Text = " an nach Tastendruck" Then
+        If ComboBox_DSP_State.Text = " on after keypress" Then
             ComboBox_DSP_ON_State.Visible = False
             ComboBox_DSP_ON_State.Text = " Setpoint"
             DisplayValueAtStateOn = 1
@@ -373,7 +373,7 @@ Partial Public Class Form3
                 End If
             ElseIf DisplayValueAtStateOn_old = 4 Then
                 DisplayValueAtStateOn = 4
-                ComboBox_DSP_ON_State.Text = " Fanstage"
+                ComboBox_DSP_ON_State.Text = " Lüfterstufe"
                 CheckBox_Temp.Checked = True
                 CheckBox_Temp.Enabled = True
                 CheckBox_Humi.Checked = True

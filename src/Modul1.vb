@@ -60,11 +60,11 @@ Public Module Modul1
             If DisplayValueAtStateOn = 1 Then
                 Form3.ComboBox_DSP_ON_State.Text = " Setpoint"
             ElseIf DisplayValueAtStateOn = 2 Then
-                Form3.ComboBox_DSP_ON_State.Text = " Temperature"
+                Form3.ComboBox_DSP_ON_State.Text = " Temperatur"
             ElseIf DisplayValueAtStateOn = 3 Then
-                Form3.ComboBox_DSP_ON_State.Text = " Humidity"
+                Form3.ComboBox_DSP_ON_State.Text = " Feuchte"
             ElseIf DisplayValueAtStateOn = 4 Then
-                Form3.ComboBox_DSP_ON_State.Text = " Fanstage"
+                Form3.ComboBox_DSP_ON_State.Text = " Lüfterstufe"
             End If
         End If
 

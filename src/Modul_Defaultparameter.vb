@@ -61,7 +61,7 @@ Module Modul_Defaultparameter
 		Form3.NumericUpDown_DSP_Delay.Value = 3
 		DisplayDelay = Convert.ToInt32(Form3.NumericUpDown_DSP_Delay.Value)
 		DisplayDelay_old = DisplayDelay
-		Form3.ComboBox_DSP_State.Text = " an nach Tastendruck"
+		Form3.ComboBox_DSP_State.Text = " on after keypress"
 		DisplayState = False
 		DisplayState_old = DisplayState
 		Form3.ComboBox_DSP_ON_State.Text = " Setpoint"
