@@ -46,6 +46,8 @@ Public NotInheritable Class Running
         Next
         GetType(Modul_Global).TypeInitializer.Invoke(Nothing, Nothing)
         Ui = New Thread(Sub() Program.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        ' A run that a test leaves open must not keep the test process alive.
+        Ui.IsBackground = True
         Ui.SetApartmentState(ApartmentState.STA)
         Ui.Start()
         ' An ended run's window can stay listed for a while; the new one is a window not seen before.
