@@ -54,6 +54,8 @@ Public NotInheritable Class Running
         WaitFor(Function() Application.OpenForms.OfType(Of Form3)().Any(Function(Shown) Shown.Visible AndAlso Not Seen.Contains(Shown)))
         Form = Application.OpenForms.OfType(Of Form3)().First(Function(Shown) Shown.Visible AndAlso Not Seen.Contains(Shown))
         Seen.Add(Form)
+        ' The window is listed before Form3Load has run; Shown comes after it.
+        WaitFor(Function() Field(Of Boolean)(Form, "shown_raised"))
     End Sub
 
     ''' <summary>Ends the program and starts it again; the device keeps running.</summary>
