@@ -68,7 +68,11 @@ Public NotInheritable Class Running
     Private Sub [End]()
         If Ui.IsAlive Then
             Form.BeginInvoke(Sub() Form.Close())
-            Ui.Join(10000)
+            ' A dialog a failed test left open keeps the window; the next tests need its thread gone.
+            If Not Ui.Join(10000) AndAlso Form.IsHandleCreated Then
+                Form.BeginInvoke(Sub() Application.ExitThread())
+                Ui.Join(10000)
+            End If
         End If
         ' The ended program's device poll would wait on for a timeout that no timer counts any more.
         Form.BackgroundWorker1.CancelAsync()
@@ -174,6 +178,8 @@ Public NotInheritable Class Running
 
     Private Shared Sub WaitForDialog(Dialog As CommonDialog)
         WaitFor(Function() DialogShown(Dialog))
+        ' Mono's dialog fills in its own fields just after it shows.
+        Thread.Sleep(300)
     End Sub
 
     Private Shared Function DialogShown(Dialog As CommonDialog) As Boolean
