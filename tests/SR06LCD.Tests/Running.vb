@@ -209,10 +209,13 @@ Public NotInheritable Class Running
     End Property
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        [End]()
-        If Device IsNot Nothing AndAlso Not Device.HasExited Then Device.Kill()
-        File.Delete("/dev/ttyUSB0")
-        File.Delete(Unplugged)
+        Try
+            [End]()
+        Finally
+            If Device IsNot Nothing AndAlso Not Device.HasExited Then Device.Kill()
+            File.Delete("/dev/ttyUSB0")
+            File.Delete(Unplugged)
+        End Try
     End Sub
 
 End Class
