@@ -11,6 +11,13 @@ Partial Public Class Form3
         NumericUpDown_Basesetpoint.Enabled = False
         SetpointText.Enabled = False
         TempUnitChangeBase = True
+        ' For Mono: it stacks these controls in the Designer's order when Form3 is shown, but leaves
+        ' each empty label, which has no window then, where it stands, and the controls after it fall
+        ' under it. Sending each to the back once here, before the labels below are emptied, keeps
+        ' the Designer's order. On Windows the order stays as it is.
+        For Each Child As Control In Controls.Cast(Of Control).ToArray()
+            Child.SendToBack()
+        Next
         Label5.Text = "Please select"
         Label_FirmwareVersion.Text = ""
         Label_EnOceanID.Text = ""
