@@ -157,11 +157,14 @@ Public NotInheritable Class Running
         Return Message
     End Function
 
-    ''' <summary>Waits for a file dialog of the program, enters the path, confirms it and answers
-    ''' the dialog's own question with the given button.</summary>
+    ''' <summary>Waits for a file dialog of the program, goes in it to the file's folder, enters the
+    ''' path, confirms it and answers the dialog's own question with the given button.</summary>
     Public Sub Choose(Dialog As FileDialog, Name As String, Optional Prompt As String = Nothing)
         WaitForDialog(Dialog)
         Begin(Sub()
+                  ' Mono's dialog opens on the folder it remembers from an earlier run, or on Desktop
+                  ' once that is gone, and refuses every name while it shows a missing folder.
+                  Field(Of Object)(Dialog, "mwfFileView").ChangeDirectory(Nothing, Path.GetDirectoryName(Name))
                   Field(Of ComboBox)(Dialog, "fileNameComboBox").Text = Name
                   Field(Of Button)(Dialog, "openSaveButton").PerformClick()
               End Sub)
