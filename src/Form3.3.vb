@@ -467,10 +467,11 @@ Partial Public Class Form3
 #Region "Toolstripmenu auswahl Lade_Parameter"
 
     Private Sub SR06LCD2TToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD2TToolStripMenuItem.Click
-        ' DeviceTypeLoad is assigned before the connection check. It therefore changes even when
-        ' the switch is refused because a device is connected.
-        DeviceTypeLoad = 0
+        ' The type becomes DeviceTypeLoad only while no device is connected. Otherwise
+        ' DeviceConnectedMessage compares DeviceTypeManual with the connected type.
+        DeviceTypeManual = 0
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
             ' Defaults are reloaded before the model-specific setup, so no values from the
             ' previous model carry over.
             Load_Startup_Defaultparameter()
@@ -488,8 +489,9 @@ Partial Public Class Form3
     ''' and picture.
     ''' </summary>
     Private Sub SR06LCD2TToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SR06LCD2TToolStripMenuItem1.Click
-        DeviceTypeLoad = 0
+        DeviceTypeManual = 0
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
             Load_Startup_Defaultparameter()
             Device_Types_Load()
             TabControl1.Visible = True
@@ -505,8 +507,9 @@ Partial Public Class Form3
     ''' Device_Types_Load.
     ''' </summary>
     Private Sub SR06LCD4TTyp2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp1ToolStripMenuItem.Click
-        DeviceTypeLoad = 1
+        DeviceTypeManual = 1
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
             Load_Startup_Defaultparameter()
             Device_Types_Manuel()
             TabControl1.Visible = True
@@ -519,8 +522,9 @@ Partial Public Class Form3
     End Sub
 
     Private Sub SR06LCD4TTyp3ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp3ToolStripMenuItem.Click
-        DeviceTypeLoad = 2
+        DeviceTypeManual = 2
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
             Load_Startup_Defaultparameter()
             Device_Types_Manuel()
             TabControl1.Visible = True

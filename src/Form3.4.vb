@@ -6,15 +6,16 @@ Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Each device menu handler stores the model code before checking the connection.
-    ''' DeviceConnectedMessage can then compare it with DeviceTypeManual. Defaults are loaded and
-    ''' the tabs shown only while no device is connected.
+    ''' Each device menu handler stores the model code in DeviceTypeManual before checking the
+    ''' connection. DeviceConnectedMessage can then compare it with the connected DeviceTypeLoad.
+    ''' The type is taken, defaults are loaded and the tabs shown only while no device is connected.
     ''' </summary>
     Private Sub SR06LCD4TTyp3ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCD4TTyp3ToolStripMenuItem1.Click
 
-        DeviceTypeLoad = &H3                                     'Gerätetyp merken
+        DeviceTypeManual = &H3                                   'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -36,9 +37,10 @@ Partial Public Class Form3
     ''' </summary>
     Private Sub SR06LCDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDToolStripMenuItem.Click
 
-        DeviceTypeLoad = &H80                                    'Gerätetyp merken
+        DeviceTypeManual = &H80                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -54,9 +56,10 @@ Partial Public Class Form3
     End Sub
     Private Sub SR06LCDRH4TTyp1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp1ToolStripMenuItem.Click
 
-        DeviceTypeLoad = &H80                                    'Gerätetyp merken
+        DeviceTypeManual = &H80                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -74,9 +77,10 @@ Partial Public Class Form3
 
     Private Sub SR06LCDRH4TTyp2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp2ToolStripMenuItem.Click
 
-        DeviceTypeLoad = &H81                                    'Gerätetyp merken
+        DeviceTypeManual = &H81                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -94,9 +98,10 @@ Partial Public Class Form3
 
     Private Sub SR06LCDRH4TTyp3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp3ToolStripMenuItem.Click
 
-        DeviceTypeLoad = &H82                                    'Gerätetyp merken
+        DeviceTypeManual = &H82                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -114,9 +119,10 @@ Partial Public Class Form3
 
     Private Sub SR06LCDRH4TTyp3ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp3ToolStripMenuItem1.Click
 
-        DeviceTypeLoad = &H83                                    'Gerätetyp merken
+        DeviceTypeManual = &H83                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -134,9 +140,10 @@ Partial Public Class Form3
 
     Private Sub SR06LCD4TTypZenlelinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCD4TTypZenlelinToolStripMenuItem.Click
 
-        DeviceTypeLoad = &H7E                                    'Gerätetyp merken
+        DeviceTypeManual = &H7E                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -156,9 +163,10 @@ Partial Public Class Form3
 
         ' &HFE is in the device group that uses the 0.16 hysteresis factor. &H7E above is not, so
         ' it uses the other factor.
-        DeviceTypeLoad = &HFE                                    'Gerätetyp merken
+        DeviceTypeManual = &HFE                                  'Gerätetyp merken
 
         If ConnectedMerker = False Then
+            DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
             Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
@@ -175,8 +183,8 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Warns only when the picked type differs from DeviceTypeManual. Afterwards DeviceTypeManual
-    ''' is 0, so the next pick of a nonzero type warns again.
+    ''' Warns only when the picked type, DeviceTypeManual, differs from the connected
+    ''' DeviceTypeLoad. Afterwards DeviceTypeManual is 0.
     ''' </summary>
     Private Sub DeviceConnectedMessage()
 

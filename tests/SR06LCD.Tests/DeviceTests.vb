@@ -180,6 +180,7 @@ Public Class DeviceTests
             App.Begin(Sub() App.Form.SR06LCDToolStripMenuItem.PerformClick())
             Assert.Equal("Gerät verbunden, ändern des Gerätetyps nicht möglich", App.Answer("OK"))
             Assert.Equal("SR06 LCD 2T", App.Read(Function() App.Form.Label5.Text))
+            Assert.Equal(0, DeviceTypeLoad)
         End Using
     End Sub
 
