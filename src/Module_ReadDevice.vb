@@ -83,11 +83,11 @@ Module Module_ReadDevice
             Checksum = ReceiveValues(3) + ReceiveValues(4) + ReceiveValues(5) + ReceiveValues(6) + ReceiveValues(7) + ReceiveValues(8) + ReceiveValues(9) + ReceiveValues(10) + ReceiveValues(11) + ReceiveValues(12) + ReceiveValues(13) + ReceiveValues(14) + ReceiveValues(2)
             Checksum = Checksum And &HFF
         Else
-            Checksum = 0
+            Checksum = -1
         End If
 
         If Checksum = ReceiveValues(15) Then
-            ' Only the first ID byte is padded to two hex digits.
+            ' Each ID byte is padded to two hex digits.
             If ReceiveValues(3) < 16 Then
                 Form3.TextBox5.Text = "0" ' Nur eine Hex Stelle
                 Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(3), 16)))
@@ -95,9 +95,9 @@ Module Module_ReadDevice
                 Form3.TextBox5.Text = UCase(Convert.ToString(ReceiveValues(3), 16))
             End If
 
-            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(4), 16)))
-            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(5), 16)))
-            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(6), 16)))
+            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(4), 16).PadLeft(2, "0"c)))
+            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(5), 16).PadLeft(2, "0"c)))
+            Form3.TextBox5.AppendText(UCase(Convert.ToString(ReceiveValues(6), 16).PadLeft(2, "0"c)))
             Form3.Label_EnOceanID.Text = Form3.TextBox5.Text
 
             ' Any other band code leaves the label unchanged.
@@ -130,12 +130,12 @@ Module Module_ReadDevice
     Sub Config_Read_Ready() 'Auswerten der Rückmeldung der Einstellungen
         Dim Checksum As Integer
         ' A settings reply has header A5 5A followed by &H40 or &H50. Any other header sets the
-        ' checksum to 0.
+        ' checksum to -1, which no checksum byte matches.
         If ReceiveValues(0) = &HA5 And ReceiveValues(1) = &H5A And (ReceiveValues(2) = &H40 Or ReceiveValues(2) = &H50) Then
             Checksum = ReceiveValues(2) + ReceiveValues(3) + ReceiveValues(4) + ReceiveValues(5) + ReceiveValues(6) + ReceiveValues(7) + ReceiveValues(8) + ReceiveValues(9) + ReceiveValues(10) + ReceiveValues(11) + ReceiveValues(12) + ReceiveValues(13) + ReceiveValues(14)
             Checksum = Checksum And &HFF
         Else
-            Checksum = 0
+            Checksum = -1
         End If
         If Checksum = ReceiveValues(15) Then
             DeviceTypeLoad = ReceiveValues(3)

@@ -23,14 +23,14 @@ Public Class DeviceTests
 
     <Fact>
     Public Sub ConnectLoadsTheDeviceSettingsOnYesAndTheTypeDefaultsOnNo()
-        Using App As New Running("128 51 0180A1B2")
+        Using App As New Running("128 51 0180A10B")
             App.Connect(False)
             WriteWakeUp(App, 150)
 
             App.Restart()
             App.Connect(True)
             Assert.Equal(150D, WakeUpField(App))
-            Assert.Equal("0180A1B2", App.Read(Function() App.Form.Label_EnOceanID.Text))
+            Assert.Equal("0180A10B", App.Read(Function() App.Form.Label_EnOceanID.Text))
             Assert.Equal("868MHz", App.Read(Function() App.Form.Label_Frequenz.Text))
             Assert.Equal("3.3", App.Read(Function() App.Form.Label_FirmwareVersion.Text))
             Assert.Equal("SR06 LCD rH 2T", App.Read(Function() App.Form.Label5.Text))
@@ -220,6 +220,12 @@ Public Class DeviceTests
                                                                  Receive(New Byte() {0, 0, &H40, &H80, &H12, &H38, 21, 3, 100, 10, 3, &H55, &H1F, &H33, 0, 0}, ChecksumError)
                                                                  Config_Read_Ready()
                                                              End Sub)
+            ' No reply at all leaves the cleared buffer, whose checksum byte 0 must not pass either.
+            App.Run(Sub()
+                        Array.Clear(ReceiveValues, 0, 16)
+                        ID_READ_READY()
+                        Config_Read_Ready()
+                    End Sub)
             Feed(1)
             Assert.Equal("", App.Read(Function() App.Form.Label_EnOceanID.Text))
             Assert.Equal("Please select", App.Read(Function() App.Form.Label5.Text))
