@@ -80,8 +80,8 @@ Public Module Modul1
             Form3.ComboBox_Show_OCC.Text = " active"
         End If
 
-        ' The setpoint texts read the controls' current values. In °C mode the controls get
-        ' Basesetpoint and SetpointCorrection only further below.
+        ' The setpoint texts read the controls' current values. The controls get Basesetpoint and
+        ' SetpointCorrection only further below, and a value that changes there rebuilds the texts.
         If SetpointType = False Then
             Form3.ComboBox_Setpoint_Type.Text = " relative"
             Form3.NumericUpDown_Basesetpoint.Enabled = False
@@ -136,11 +136,14 @@ Public Module Modul1
         ElseIf TempUnit = True Then
             Form3.ComboBox_Temp_Unit.Text = " °F"
             ' °F shift steps are 1.8, so 1.8 to 18 °F covers the same 1 to 10 K as the °C range.
-            ' Basesetpoint and SetpointCorrection are not written to the controls in this branch.
             Form3.NumericUpDown_Setpoint_Shift.Maximum = 18
             Form3.NumericUpDown_Setpoint_Shift.Minimum = 1.8D
             Form3.NumericUpDown_Setpoint_Shift.DecimalPlaces = 1
             Form3.NumericUpDown_Setpoint_Shift.Increment = 1.8D
+            Form3.NumericUpDown_Basesetpoint.Value = Basesetpoint
+            ' In whole steps, as Write_Parameter_Change sends it: the field's handler keeps only the
+            ' whole number of an edited °F shift, e.g. 5 for 5.4.
+            Form3.NumericUpDown_Setpoint_Shift.Value = Math.Round(SetpointCorrection / 1.8) * 1.8
         End If
 
 
@@ -257,7 +260,7 @@ Public Module Modul1
 
             Form3.ComboBox_Show_OCC.Visible = False
             Form3.Label22.Visible = False
-            If (DeviceTypeLoad <> &H7E Or DeviceTypeLoad <> &HFE) And FirmwareVersion < 32 Then
+            If (DeviceTypeLoad = &H7E Or DeviceTypeLoad = &HFE) And FirmwareVersion < 32 Then
                 Form3.ComboBox_Auto_OCC.Visible = False
                 Form3.Label21.Visible = False
             Else

@@ -54,6 +54,19 @@ Public Class DeviceTests
             App.Run(Sub() App.Form.Button4.PerformClick())
             Running.WaitFor(Function() WakeUpField(App) = 100D)
             Assert.Equal(Color.Black, App.Read(Function() App.Form.NumericUpDown_WakeUp.ForeColor))
+
+            ' A device in °F: its base setpoint and correction replace the edited ones as well.
+            App.Run(Sub() App.Form.ComboBox_Temp_Unit.SelectedItem = " °F")
+            WriteWakeUp(App, 120)
+            Assert.Equal(5.4D, App.Read(Function() App.Form.NumericUpDown_Setpoint_Shift.Value))
+            App.Run(Sub()
+                        App.Form.NumericUpDown_Basesetpoint.Value = 25
+                        App.Form.NumericUpDown_Setpoint_Shift.Value = 12.6D
+                    End Sub)
+            App.Run(Sub() App.Form.Button4.PerformClick())
+            Running.WaitFor(Function() App.Read(Function() App.Form.NumericUpDown_Setpoint_Shift.Value) = 5.4D)
+            Assert.Equal(21D, App.Read(Function() App.Form.NumericUpDown_Basesetpoint.Value))
+            Assert.Equal("69.8", App.Read(Function() App.Form.SetpointText.Text))
         End Using
     End Sub
 
@@ -146,14 +159,18 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub FactoryModeStaysClosedBelowFirmware32()
-        Using App As New Running("0 31 0180A1B2")
-            App.Connect(False)
+    Public Sub FactoryModeStaysClosedBelowFirmware32WhereAutoOccStaysOffered()
+        Using App As New Running("2 31 0180A1B2")
+            App.Connect(True)
             For Click As Integer = 1 To 6
                 App.Click(App.Form.PictureBox4)
             Next
             Assert.False(App.Read(Function() App.Form.GroupBox2.Visible))
             Assert.Equal(SystemColors.Window, App.Read(Function() App.Form.BackColor))
+            Assert.True(App.Read(Function()
+                                     App.Form.TabControl1.SelectedTab = App.Form.TabPage3
+                                     Return App.Form.ComboBox_Auto_OCC.Visible
+                                 End Function))
         End Using
     End Sub
 
