@@ -51,8 +51,8 @@ Partial Public Class Form3
 		Dim Reader_File As String = OpenFileDialog1.FileName
 		Lines_Parameter_read = 0
 		Bool_Correctfile = False
-		' EndsWith is case-sensitive here, so a name ending in ".PAR" is rejected.
-		If OpenFileDialog1.FileName.EndsWith(".par") Then
+		' The extension is compared without case, so a name ending in ".PAR" is taken too.
+		If OpenFileDialog1.FileName.EndsWith(".par", StringComparison.OrdinalIgnoreCase) Then
 			Parfile_Alllines_Load = System.IO.File.ReadAllLines(Reader_File)
 			' Parameter values start at line index 5. Every offset below is relative to it, and
 			' the file layout is fixed by position, not by key.
@@ -69,7 +69,13 @@ Partial Public Class Form3
 
 
 				' Each Value assignment throws if the number lies outside the range set by the
-				' defaults or by service mode.
+				' defaults or by service mode. A file saved in service mode can hold a wake-up,
+				' heartbeat or display delay outside the normal ranges; it is refused before any
+				' control or variable is changed.
+				If CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read)).GetNumbers) < NumericUpDown_WakeUp.Minimum Or CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 1)).GetNumbers) < NumericUpDown_HeartBeat.Minimum Or CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 11)).GetNumbers) > NumericUpDown_DSP_Delay.Maximum Then
+					MsgBox("Parameter values lie outside the permitted range.", MsgBoxStyle.Critical, "Incorrect file format")
+					Exit Sub
+				End If
 				Dim Value_Numbers As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read))
 				NumericUpDown_WakeUp.Value = CInt(Value_Numbers.GetNumbers)
 				WakeUp = Convert.ToInt32(NumericUpDown_WakeUp.Value)

@@ -89,6 +89,15 @@ Public Class FileTests
             Assert.Equal("Connected device does not support these parameters", App.Answer("OK"))
             Assert.Equal(100D, App.Read(Function() App.Form.NumericUpDown_WakeUp.Value))
             Assert.Equal(" relative", App.Read(Function() App.Form.ComboBox_Setpoint_Type.Text))
+
+            ' A wake-up time that only the service mode allows.
+            Dim Service As String = Path.Combine(Projects, "service.par")
+            File.WriteAllText(Service, File.ReadAllText(Other).Replace("WakeUp Time:                150s", "WakeUp Time:                50s"))
+            App.Run(Sub() App.Form.SR06LCD4TTyp1ToolStripMenuItem.PerformClick())
+            Load(App, Service)
+            Assert.Equal("Parameter values lie outside the permitted range.", App.Answer("OK"))
+            Assert.Equal(100D, App.Read(Function() App.Form.NumericUpDown_WakeUp.Value))
+            Assert.Equal(" relative", App.Read(Function() App.Form.ComboBox_Setpoint_Type.Text))
         End Using
     End Sub
 
