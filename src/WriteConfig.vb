@@ -123,8 +123,8 @@ Module WriteConfig
                 Time += 1
             End While
             Time = 0
-            Dim CountBytes As Integer = ReceiveBytes - 16
-            ' This always leaves 16, so exactly 16 bytes are read whatever BytesToRead reported.
+            Dim CountBytes As Integer = Math.Max(ReceiveBytes - 16, 0)
+            ' This caps the count at 16, so at most 16 bytes are read and none that has not arrived.
             ReceiveBytes = ReceiveBytes - CountBytes
 
             While ReceiveBytes > 0
@@ -180,7 +180,7 @@ Module WriteConfig
                 Time += 1
             End While
             Time = 0
-            Dim CountBytes As Integer = ReceiveBytes - 16
+            Dim CountBytes As Integer = Math.Max(ReceiveBytes - 16, 0)
             ReceiveBytes -= CountBytes
             While ReceiveBytes > 0
                 If ReceiveBytes > 0 Then
@@ -193,7 +193,7 @@ Module WriteConfig
                 CheckSum = ReceiveValues(13) + ReceiveValues(12) + ReceiveValues(11) + ReceiveValues(10) + ReceiveValues(9) + ReceiveValues(8) + ReceiveValues(7) + ReceiveValues(6) + ReceiveValues(5) + ReceiveValues(4) + ReceiveValues(3) + ReceiveValues(2) + ReceiveValues(1)
                 CheckSum = CheckSum And &HFF
             Else
-                CheckSum = 0
+                CheckSum = -1
             End If
             If CheckSum = ReceiveValues(0) Then
                 ' A reply index is 15 minus the position in the parameter frame, so byte 10 here
@@ -241,7 +241,8 @@ Module WriteConfig
                     ShowOCCSymbol_old = ShowOCCSymbol
 
                     Basesetpoint = CInt(ReceiveValues(9))
-                    SetpointCorrection = CSng(ReceiveValues(8))
+                    ' A °F correction comes in Celsius steps, as in Config_Read_Ready.
+                    SetpointCorrection = CSng(ReceiveValues(8)) * If((ReceiveValues(10) And &H1) = 1, 9 / 5, 1)
                     SetpointType = (ReceiveValues(10) And &H2) >> 1
                     TempUnit = ReceiveValues(10) And &H1
                     ' Older firmware has no scale bit, so the scale control is hidden and 8 bit is
