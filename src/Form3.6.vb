@@ -588,8 +588,11 @@ Partial Public Class Form3
                     ' The copy count chosen in the print dialog is passed to the document that
                     ' actually prints.
                     PrintDocument1.PrinterSettings.Copies = name_copy
-                    PrintDocument1.Print()
-                    fileToPrint.Close()
+                    Try
+                        PrintDocument1.Print()
+                    Finally
+                        fileToPrint.Close()
+                    End Try
                 End If
 
             End If
@@ -609,8 +612,11 @@ Partial Public Class Form3
                 printFont = New System.Drawing.Font("Lucida Console", 10)
 
                 PrintDocument1.PrinterSettings.Copies = name_copy
-                PrintDocument1.Print()
-                fileToPrint.Close()
+                Try
+                    PrintDocument1.Print()
+                Finally
+                    fileToPrint.Close()
+                End Try
             End If
             ' The temporary file is deleted whether the print dialog was confirmed or cancelled.
             My.Computer.FileSystem.DeleteFile(Me.Name)

@@ -123,9 +123,9 @@ Partial Public Class Form3
     ''' modifier.
     ''' </summary>
     Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" ( _
-  ByVal hWnd As Long, ByVal lOperation As String, ByVal lpFile As String, _
-  ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) _
-As Long
+  ByVal hWnd As IntPtr, ByVal lOperation As String, ByVal lpFile As String, _
+  ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) _
+As IntPtr
 
     ''' <summary>
     ''' A StreamReader keeps its file open until it is closed or disposed. Keeping it as a field
