@@ -72,16 +72,17 @@ Partial Public Class Form3
 				' defaults or by service mode. A file saved in service mode can hold a wake-up,
 				' heartbeat or display delay outside the normal ranges; it is refused before any
 				' control or variable is changed.
-				If CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read)).GetNumbers) < NumericUpDown_WakeUp.Minimum Or CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 1)).GetNumbers) < NumericUpDown_HeartBeat.Minimum Or CInt(New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 11)).GetNumbers) > NumericUpDown_DSP_Delay.Maximum Then
+				Dim Value_Numbers As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read))
+				Dim Value_Numbers1 As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 1))
+				Dim Value_Numbers4 As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 11))
+				If CInt(Value_Numbers.GetNumbers) < NumericUpDown_WakeUp.Minimum Or CInt(Value_Numbers1.GetNumbers) < NumericUpDown_HeartBeat.Minimum Or CInt(Value_Numbers4.GetNumbers) > NumericUpDown_DSP_Delay.Maximum Then
 					MsgBox("Parameter values lie outside the permitted range.", MsgBoxStyle.Critical, "Incorrect file format")
 					Exit Sub
 				End If
-				Dim Value_Numbers As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read))
 				NumericUpDown_WakeUp.Value = CInt(Value_Numbers.GetNumbers)
 				WakeUp = Convert.ToInt32(NumericUpDown_WakeUp.Value)
 				WakeUp_old = WakeUp
 
-				Dim Value_Numbers1 As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 1))
 				NumericUpDown_HeartBeat.Value = CInt(Value_Numbers1.GetNumbers)
 				Heartbeat = Convert.ToInt32(NumericUpDown_HeartBeat.Value)
 				Heartbeat_old = Heartbeat
@@ -126,7 +127,6 @@ Partial Public Class Form3
 				End If
 				AutoOcc_old = AutoOcc
 
-				Dim Value_Numbers4 As New StripNumbers(Parfile_Alllines_Load(Lines_Parameter_read + 11))
 				NumericUpDown_DSP_Delay.Value = CInt(Value_Numbers4.GetNumbers)
 				DisplayDelay = Convert.ToInt32(NumericUpDown_DSP_Delay.Value)
 				DisplayDelay_old = DisplayDelay

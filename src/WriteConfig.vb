@@ -241,10 +241,11 @@ Module WriteConfig
                     ShowOCCSymbol_old = ShowOCCSymbol
 
                     Basesetpoint = CInt(ReceiveValues(9))
-                    ' A °F correction comes in Celsius steps, as in Config_Read_Ready.
-                    SetpointCorrection = CSng(ReceiveValues(8)) * If((ReceiveValues(10) And &H1) = 1, 9 / 5, 1)
+                    SetpointCorrection = CSng(ReceiveValues(8))
                     SetpointType = (ReceiveValues(10) And &H2) >> 1
                     TempUnit = ReceiveValues(10) And &H1
+                    ' A °F correction comes in Celsius steps, as in Config_Read_Ready.
+                    If TempUnit Then SetpointCorrection = SetpointCorrection * 9 / 5
                     ' Older firmware has no scale bit, so the scale control is hidden and 8 bit is
                     ' assumed.
                     If FirmwareVersion >= 333 Then
