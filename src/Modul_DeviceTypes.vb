@@ -1,4 +1,4 @@
-Public Module Modul1
+Public Module Modul_DeviceTypes
 
     ''' <summary>
     ''' Fills Form3 from the setting variables, shows or hides options by DeviceTypeLoad and
