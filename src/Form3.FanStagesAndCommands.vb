@@ -438,7 +438,7 @@ Partial Public Class Form3
 
     End Sub
     'Wert für Kalibrierung verändert
-    Private Sub NumericUpDown1_ValueChanged_1(sender As Object, e As EventArgs) Handles NumericUpDown1.ValueChanged
+    Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown1.ValueChanged
 
         Dim dnub_offset As Double
 

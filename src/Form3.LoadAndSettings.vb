@@ -56,7 +56,7 @@ Partial Public Class Form3
 
 #Region "Exit Programm"
     'Programmende 
-    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form3_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Both serial ports are closed before the application exits. Button2_Click repeats this
         ' sequence, and the two must stay alike.
         If SearchPort.IsOpen Then
@@ -87,7 +87,7 @@ Partial Public Class Form3
     ''' is already counted, so repeated edits away from the read-out value count once, and returning
     ''' to Basesetpoint_old takes that one back.
     ''' </summary>
-    Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_Basesetpoint.ValueChanged
+    Private Sub NumericUpDown_Basesetpoint_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_Basesetpoint.ValueChanged
         ' The scheduler is paused while the handler updates shared values. Every path must reach
         ' Scheduler.Start at the end, or the scheduler stays halted.
         Scheduler.Stop()
@@ -110,7 +110,7 @@ Partial Public Class Form3
         Scheduler.Start()
     End Sub
 
-    Private Sub NumericUpDown2_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_Setpoint_Shift.ValueChanged
+    Private Sub NumericUpDown_Setpoint_Shift_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_Setpoint_Shift.ValueChanged
         Scheduler.Stop()
         Static AflagSetpoint_Shift As Boolean = False
         SetpointCorrection = Convert.ToInt32(NumericUpDown_Setpoint_Shift.Value)
@@ -132,7 +132,7 @@ Partial Public Class Form3
         Scheduler.Start()
     End Sub
 
-    Private Sub NumericUpDown3_ValueChanged_1(sender As Object, e As EventArgs) Handles NumericUpDown_WakeUp.ValueChanged
+    Private Sub NumericUpDown_WakeUp_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_WakeUp.ValueChanged
         Scheduler.Stop()
         Static AflagWakeup As Boolean = False
 
@@ -159,12 +159,12 @@ Partial Public Class Form3
         ' decimal. For example, 10 × 30 = 300 s / 5 min, and 7 × 13 = 91 s / 1.5 min. The values
         ' are Decimal, so Math.Round rounds midpoints to even: 75 s gives 1.2 min. This runs even
         ' before the readout is complete, and the same formula is in
-        ' NumericUpDown4_ValueChanged_1; both must stay alike.
+        ' NumericUpDown_HeartBeat_ValueChanged; both must stay alike.
         TextBox4.Text = NumericUpDown_WakeUp.Value * NumericUpDown_HeartBeat.Value & " s  /  " & Math.Round((NumericUpDown_WakeUp.Value * NumericUpDown_HeartBeat.Value) / 60, 1) & " min"
         Scheduler.Start()
     End Sub
 
-    Private Sub NumericUpDown4_ValueChanged_1(sender As Object, e As EventArgs) Handles NumericUpDown_HeartBeat.ValueChanged
+    Private Sub NumericUpDown_HeartBeat_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_HeartBeat.ValueChanged
         Scheduler.Stop()
         Static AflagHeartbeat As Boolean = False
         If ReadOutComplete = True Then
@@ -183,14 +183,14 @@ Partial Public Class Form3
                 End If
             End If
         End If
-        ' Keep this identical to the formula in NumericUpDown3_ValueChanged_1, so the total is the
-        ' same whichever of the two fields changed.
+        ' Keep this identical to the formula in NumericUpDown_WakeUp_ValueChanged, so the total is
+        ' the same whichever of the two fields changed.
         TextBox4.Text = NumericUpDown_WakeUp.Value * NumericUpDown_HeartBeat.Value & " s  /  " & Math.Round((NumericUpDown_WakeUp.Value * NumericUpDown_HeartBeat.Value) / 60, 1) & " min"
         Scheduler.Start()
 
     End Sub
 
-    Private Sub NumericUpDown5_ValueChanged_1(sender As Object, e As EventArgs) Handles NumericUpDown_DSP_Delay.ValueChanged
+    Private Sub NumericUpDown_DSP_Delay_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown_DSP_Delay.ValueChanged
         Scheduler.Stop()
         Static AflagDisplayDelay As Boolean = False
 
@@ -503,10 +503,9 @@ Partial Public Class Form3
         End If
     End Sub
     ''' <summary>
-    ''' This handles the Typ1 menu item. The 4T models use Device_Types_Manuel instead of
-    ''' Device_Types_Load.
+    ''' The 4T models use Device_Types_Manuel instead of Device_Types_Load.
     ''' </summary>
-    Private Sub SR06LCD4TTyp2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp1ToolStripMenuItem.Click
+    Private Sub SR06LCD4TTyp1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp1ToolStripMenuItem.Click
         DeviceTypeManual = 1
         If ConnectedMerker = False Then
             DeviceTypeLoad = DeviceTypeManual

@@ -296,12 +296,12 @@ Partial Public Class Form3
         End If
     End Sub
 
-    Private Sub Button9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim url As String = "http://www.sensor-vendor.example/download-archive/EasySens%20-%20Sender/Raumbedienger%C3%A4te/SR06%20LCD/Produktbl%C3%A4tter/SR06_LCD_EasySens_Datenblatt_de.pdf"
         ' Process.Start with a URL opens it in the default browser.
         Process.Start(url)
     End Sub
-    Private Sub Button10_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
 		' Opens the default mail client with the subject filled in and an empty body.
 		Dim mailHyperlink As String = "mailto:support@sensor-vendor.example?subject=Anfrage SR06 LCD Konfigurationssoftware&body="
 		Process.Start(mailHyperlink)
@@ -311,7 +311,7 @@ Partial Public Class Form3
 	''' Closes the help panel and re-enables the three menu items that HilfeToolStripMenuItem_Click
 	''' disabled. The two handlers must stay paired.
 	''' </summary>
-	Private Sub Button11_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+	Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
 		ToolStripMenuItem1.Enabled = True
 		GerätetypToolStripMenuItem.Enabled = True
 		HilfeToolStripMenuItem.Enabled = True
