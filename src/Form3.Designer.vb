@@ -113,14 +113,14 @@ Partial Class Form3
         Me.SR06LCD2TToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCD2TToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCD4TTyp1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SR06LCD4TTyp2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCD4TTyp3ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SR06LCD4TTyp3ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MitFeuchtemessungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SR06LCDToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SR06LCDRH2TToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SR06LCDRH2TToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCDRH4TTyp1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCDRH4TTyp2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCDRH4TTyp3ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SR06LCDRH4TTyp3ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.OEMGeräteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCD4TTypZenlelinToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SR06LCDRH4TTypZenlelinToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1149,7 +1149,7 @@ Partial Class Form3
         '
         'OhneFeuchtemessungToolStripMenuItem
         '
-        Me.OhneFeuchtemessungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SR06LCD2TToolStripMenuItem, Me.SR06LCD2TToolStripMenuItem1, Me.SR06LCD4TTyp1ToolStripMenuItem, Me.SR06LCD4TTyp3ToolStripMenuItem, Me.SR06LCD4TTyp3ToolStripMenuItem1})
+        Me.OhneFeuchtemessungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SR06LCD2TToolStripMenuItem, Me.SR06LCD2TToolStripMenuItem1, Me.SR06LCD4TTyp1ToolStripMenuItem, Me.SR06LCD4TTyp2ToolStripMenuItem, Me.SR06LCD4TTyp3ToolStripMenuItem})
         Me.OhneFeuchtemessungToolStripMenuItem.Name = "OhneFeuchtemessungToolStripMenuItem"
         Me.OhneFeuchtemessungToolStripMenuItem.Size = New System.Drawing.Size(244, 22)
         Me.OhneFeuchtemessungToolStripMenuItem.Text = "Without humidity measurement"
@@ -1172,54 +1172,54 @@ Partial Class Form3
         Me.SR06LCD4TTyp1ToolStripMenuItem.Size = New System.Drawing.Size(169, 22)
         Me.SR06LCD4TTyp1ToolStripMenuItem.Text = "SR06 LCD 4T Typ1"
         '
+        'SR06LCD4TTyp2ToolStripMenuItem
+        '
+        Me.SR06LCD4TTyp2ToolStripMenuItem.Name = "SR06LCD4TTyp2ToolStripMenuItem"
+        Me.SR06LCD4TTyp2ToolStripMenuItem.Size = New System.Drawing.Size(169, 22)
+        Me.SR06LCD4TTyp2ToolStripMenuItem.Text = "SR06 LCD 4T Typ2"
+        '
         'SR06LCD4TTyp3ToolStripMenuItem
         '
         Me.SR06LCD4TTyp3ToolStripMenuItem.Name = "SR06LCD4TTyp3ToolStripMenuItem"
         Me.SR06LCD4TTyp3ToolStripMenuItem.Size = New System.Drawing.Size(169, 22)
-        Me.SR06LCD4TTyp3ToolStripMenuItem.Text = "SR06 LCD 4T Typ2"
-        '
-        'SR06LCD4TTyp3ToolStripMenuItem1
-        '
-        Me.SR06LCD4TTyp3ToolStripMenuItem1.Name = "SR06LCD4TTyp3ToolStripMenuItem1"
-        Me.SR06LCD4TTyp3ToolStripMenuItem1.Size = New System.Drawing.Size(169, 22)
-        Me.SR06LCD4TTyp3ToolStripMenuItem1.Text = "SR06 LCD 4T Typ3"
+        Me.SR06LCD4TTyp3ToolStripMenuItem.Text = "SR06 LCD 4T Typ3"
         '
         'MitFeuchtemessungToolStripMenuItem
         '
-        Me.MitFeuchtemessungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SR06LCDToolStripMenuItem, Me.SR06LCDRH4TTyp1ToolStripMenuItem, Me.SR06LCDRH4TTyp2ToolStripMenuItem, Me.SR06LCDRH4TTyp3ToolStripMenuItem, Me.SR06LCDRH4TTyp3ToolStripMenuItem1})
+        Me.MitFeuchtemessungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SR06LCDRH2TToolStripMenuItem, Me.SR06LCDRH2TToolStripMenuItem1, Me.SR06LCDRH4TTyp1ToolStripMenuItem, Me.SR06LCDRH4TTyp2ToolStripMenuItem, Me.SR06LCDRH4TTyp3ToolStripMenuItem})
         Me.MitFeuchtemessungToolStripMenuItem.Name = "MitFeuchtemessungToolStripMenuItem"
         Me.MitFeuchtemessungToolStripMenuItem.Size = New System.Drawing.Size(244, 22)
         Me.MitFeuchtemessungToolStripMenuItem.Text = "With humidity measurement"
         '
-        'SR06LCDToolStripMenuItem
+        'SR06LCDRH2TToolStripMenuItem
         '
-        Me.SR06LCDToolStripMenuItem.Name = "SR06LCDToolStripMenuItem"
-        Me.SR06LCDToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
-        Me.SR06LCDToolStripMenuItem.Text = "SR06 LCD rH 2T"
+        Me.SR06LCDRH2TToolStripMenuItem.Name = "SR06LCDRH2TToolStripMenuItem"
+        Me.SR06LCDRH2TToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
+        Me.SR06LCDRH2TToolStripMenuItem.Text = "SR06 LCD rH 2T"
+        '
+        'SR06LCDRH2TToolStripMenuItem1
+        '
+        Me.SR06LCDRH2TToolStripMenuItem1.Name = "SR06LCDRH2TToolStripMenuItem1"
+        Me.SR06LCDRH2TToolStripMenuItem1.Size = New System.Drawing.Size(185, 22)
+        Me.SR06LCDRH2TToolStripMenuItem1.Text = "SR06 LCD rH 2T+"
         '
         'SR06LCDRH4TTyp1ToolStripMenuItem
         '
         Me.SR06LCDRH4TTyp1ToolStripMenuItem.Name = "SR06LCDRH4TTyp1ToolStripMenuItem"
         Me.SR06LCDRH4TTyp1ToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
-        Me.SR06LCDRH4TTyp1ToolStripMenuItem.Text = "SR06 LCD rH 2T+"
+        Me.SR06LCDRH4TTyp1ToolStripMenuItem.Text = "SR06 LCD rH 4T Typ1"
         '
         'SR06LCDRH4TTyp2ToolStripMenuItem
         '
         Me.SR06LCDRH4TTyp2ToolStripMenuItem.Name = "SR06LCDRH4TTyp2ToolStripMenuItem"
         Me.SR06LCDRH4TTyp2ToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
-        Me.SR06LCDRH4TTyp2ToolStripMenuItem.Text = "SR06 LCD rH 4T Typ1"
+        Me.SR06LCDRH4TTyp2ToolStripMenuItem.Text = "SR06 LCD rH 4T Typ2"
         '
         'SR06LCDRH4TTyp3ToolStripMenuItem
         '
         Me.SR06LCDRH4TTyp3ToolStripMenuItem.Name = "SR06LCDRH4TTyp3ToolStripMenuItem"
         Me.SR06LCDRH4TTyp3ToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
-        Me.SR06LCDRH4TTyp3ToolStripMenuItem.Text = "SR06 LCD rH 4T Typ2"
-        '
-        'SR06LCDRH4TTyp3ToolStripMenuItem1
-        '
-        Me.SR06LCDRH4TTyp3ToolStripMenuItem1.Name = "SR06LCDRH4TTyp3ToolStripMenuItem1"
-        Me.SR06LCDRH4TTyp3ToolStripMenuItem1.Size = New System.Drawing.Size(185, 22)
-        Me.SR06LCDRH4TTyp3ToolStripMenuItem1.Text = "SR06 LCD rH 4T Typ3"
+        Me.SR06LCDRH4TTyp3ToolStripMenuItem.Text = "SR06 LCD rH 4T Typ3"
         '
         'OEMGeräteToolStripMenuItem
         '

@@ -10,7 +10,7 @@ Partial Public Class Form3
     ''' connection. DeviceConnectedMessage can then compare it with the connected DeviceTypeLoad.
     ''' The type is taken, defaults are loaded and the tabs shown only while no device is connected.
     ''' </summary>
-    Private Sub SR06LCD4TTyp3ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCD4TTyp3ToolStripMenuItem1.Click
+    Private Sub SR06LCD4TTyp3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCD4TTyp3ToolStripMenuItem.Click
 
         DeviceTypeManual = &H3                                   'Gerätetyp merken
 
@@ -35,7 +35,7 @@ Partial Public Class Form3
     ''' This item and the next share code &amp;H80 and EEP A5-10-12. Only the Label5 text tells them
     ''' apart.
     ''' </summary>
-    Private Sub SR06LCDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDToolStripMenuItem.Click
+    Private Sub SR06LCDRH2TToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH2TToolStripMenuItem.Click
 
         DeviceTypeManual = &H80                                  'Gerätetyp merken
 
@@ -54,7 +54,7 @@ Partial Public Class Form3
         End If
 
     End Sub
-    Private Sub SR06LCDRH4TTyp1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp1ToolStripMenuItem.Click
+    Private Sub SR06LCDRH2TToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH2TToolStripMenuItem1.Click
 
         DeviceTypeManual = &H80                                  'Gerätetyp merken
 
@@ -75,7 +75,7 @@ Partial Public Class Form3
 
     End Sub
 
-    Private Sub SR06LCDRH4TTyp2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp2ToolStripMenuItem.Click
+    Private Sub SR06LCDRH4TTyp1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp1ToolStripMenuItem.Click
 
         DeviceTypeManual = &H81                                  'Gerätetyp merken
 
@@ -96,7 +96,7 @@ Partial Public Class Form3
 
     End Sub
 
-    Private Sub SR06LCDRH4TTyp3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp3ToolStripMenuItem.Click
+    Private Sub SR06LCDRH4TTyp2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp2ToolStripMenuItem.Click
 
         DeviceTypeManual = &H82                                  'Gerätetyp merken
 
@@ -117,7 +117,7 @@ Partial Public Class Form3
 
     End Sub
 
-    Private Sub SR06LCDRH4TTyp3ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp3ToolStripMenuItem1.Click
+    Private Sub SR06LCDRH4TTyp3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SR06LCDRH4TTyp3ToolStripMenuItem.Click
 
         DeviceTypeManual = &H83                                  'Gerätetyp merken
 

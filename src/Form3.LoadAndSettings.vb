@@ -520,7 +520,7 @@ Partial Public Class Form3
         End If
     End Sub
 
-    Private Sub SR06LCD4TTyp3ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp3ToolStripMenuItem.Click
+    Private Sub SR06LCD4TTyp2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp2ToolStripMenuItem.Click
         DeviceTypeManual = 2
         If ConnectedMerker = False Then
             DeviceTypeLoad = DeviceTypeManual

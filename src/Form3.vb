@@ -31,12 +31,12 @@ Partial Public Class Form3
     Friend WithEvents OhneFeuchtemessungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCD2TToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCD4TTyp1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SR06LCD4TTyp3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SR06LCD4TTyp2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MitFeuchtemessungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SR06LCDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SR06LCDRH2TToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SR06LCDRH2TToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCDRH4TTyp1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCDRH4TTyp2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SR06LCDRH4TTyp3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OEMGeräteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCD4TTypZenlelinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SR06LCDRH4TTypZenlelinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -93,12 +93,12 @@ Partial Public Class Form3
     Friend WithEvents EEP_Label As System.Windows.Forms.Label
     Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
     ''' <summary>
-    ''' The trailing 1 separates these items from ones with the same text declared above. The
-    ''' designer derives each name from the item text.
+    ''' The designer derives each name from the item text and leaves out the +, so the names of the
+    ''' 2T+ items end in 1.
     ''' </summary>
     Friend WithEvents SR06LCD2TToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SR06LCD4TTyp3ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SR06LCDRH4TTyp3ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SR06LCD4TTyp3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SR06LCDRH4TTyp3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents Button11 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button

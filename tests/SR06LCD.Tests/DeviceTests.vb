@@ -194,7 +194,7 @@ Public Class DeviceTests
     Public Sub AnotherDeviceTypeIsRefusedWhileConnected()
         Using App As New Running(Device2T)
             App.Connect(False)
-            App.Begin(Sub() App.Form.SR06LCDToolStripMenuItem.PerformClick())
+            App.Begin(Sub() App.Form.SR06LCDRH2TToolStripMenuItem.PerformClick())
             Assert.Equal("Gerät verbunden, ändern des Gerätetyps nicht möglich", App.Answer("OK"))
             Assert.Equal("SR06 LCD 2T", App.Read(Function() App.Form.Label5.Text))
             Assert.Equal(0, DeviceTypeLoad)

@@ -41,7 +41,7 @@ Public Class StartTests
             Assert.Equal(100D, App.Read(Function() App.Form.NumericUpDown_WakeUp.Value))
             Assert.Equal("1000 s  /  16.7 min", App.Read(Function() App.Form.TextBox4.Text))
 
-            App.Run(Sub() App.Form.SR06LCDRH4TTyp2ToolStripMenuItem.PerformClick())
+            App.Run(Sub() App.Form.SR06LCDRH4TTyp1ToolStripMenuItem.PerformClick())
             Assert.Equal("SR06 LCD rH 4T Typ1", App.Read(Function() App.Form.Label5.Text))
             Assert.Equal("EEP: A5-10-22", App.Read(Function() App.Form.EEP_Label.Text))
             Assert.True(App.Read(Function() App.Form.TabControl1.TabPages.Contains(App.Form.TabPage4)))
