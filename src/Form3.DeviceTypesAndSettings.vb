@@ -229,7 +229,7 @@ Partial Public Class Form3
         ' pattern.
         Static TempUnitCountValueMerker As Boolean = False
 
-        Dim NumericUpDown_Setpoint_Shift_value3 As Double
+        Dim SetpointShiftConverted As Double
 
         If TempUnitText <> ComboBox_Temp_Unit.Text Then                                    'Wenn Einheit geändert dann ausführen
 
@@ -238,34 +238,34 @@ Partial Public Class Form3
 
             If ComboBox_Temp_Unit.Text = " °C" Then                                           'Wenn ausgewählter Text = C
 
-                Dim Tempdoubstring As String
-                Dim TempRundestring As String
+                Dim TempHystText As String
+                Dim TempHystWhole As String
 
                 ' Hysteresis step factor is 0.16 °C for &H80 to &H83 and &HFE, otherwise
                 ' 0.1568627450980392 °C. E.g. 25 steps = 4.0 °C; 51 steps with the other factor =
                 ' 8.0 °C.
                 If DeviceTypeLoad = &H80 Or DeviceTypeLoad = &H81 Or DeviceTypeLoad = &H82 Or DeviceTypeLoad = &H83 Or DeviceTypeLoad = &HFE Then
-                    Tempdoubstring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 1)
-                    TempRundestring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 0)
+                    TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 1)
+                    TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 0)
 
                 Else
-                    Tempdoubstring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 1)
-                    TempRundestring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 0)
+                    TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 1)
+                    TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 0)
                 End If
 
                 ' Both roundings give the same text only for a whole number. Then ".0" is appended
                 ' so the display always shows one decimal: 4 gives "4.0°C", 1.6 stays "1.6°C".
-                If Tempdoubstring = TempRundestring Then
-                    TextBox2.Text = Tempdoubstring & ".0°C"
+                If TempHystText = TempHystWhole Then
+                    TextBox2.Text = TempHystText & ".0°C"
                 Else
-                    TextBox2.Text = Tempdoubstring & "°C"
+                    TextBox2.Text = TempHystText & "°C"
                 End If
 
                 ' Convert before changing Minimum/Maximum, because lowering Maximum to 10 clamps
                 ' the current °F value. The converted number is held in a local and assigned at
                 ' the end. E.g. 9.0 °F gives 5 °C.
-                NumericUpDown_Setpoint_Shift_value3 = (NumericUpDown_Setpoint_Shift.Value * 1 / 1.8)                          'Wert anpassen an andere Einheit
-                SetpointCorrection_old = NumericUpDown_Setpoint_Shift_value3                                                  'Wert anpassen an andere Einheit
+                SetpointShiftConverted = (NumericUpDown_Setpoint_Shift.Value * 1 / 1.8)                                       'Wert anpassen an andere Einheit
+                SetpointCorrection_old = SetpointShiftConverted                                                               'Wert anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Maximum = 10                                                                     'Maximum anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Minimum = 1                                                                      'Minimum anpassen an andere Einheit
 
@@ -299,27 +299,27 @@ Partial Public Class Form3
                 NumericUpDown_Setpoint_Shift.DecimalPlaces = 1
                 NumericUpDown_Setpoint_Shift.Increment = 1.8
 
-                Dim Tempdoubstring As String
-                Dim TempRundestring As String
+                Dim TempHystText As String
+                Dim TempHystWhole As String
                 If DeviceTypeLoad = &H80 Or DeviceTypeLoad = &H81 Or DeviceTypeLoad = &H82 Or DeviceTypeLoad = &H83 Or DeviceTypeLoad = &HFE Then
                     ' Hysteresis is a difference, so °F uses only the 1.8 factor and no 32 offset:
                     ' 25 steps = 4.0 °C = 7.2 °F.
-                    Tempdoubstring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 1)
-                    TempRundestring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 0)
+                    TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 1)
+                    TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 0)
                 Else
-                    Tempdoubstring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 1)
-                    TempRundestring = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 0)
+                    TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 1)
+                    TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 0)
                 End If
 
-                If Tempdoubstring = TempRundestring Then
-                    TextBox2.Text = Tempdoubstring & ".0°F"
+                If TempHystText = TempHystWhole Then
+                    TextBox2.Text = TempHystText & ".0°F"
                 Else
-                    TextBox2.Text = Tempdoubstring & "°F"
+                    TextBox2.Text = TempHystText & "°F"
                 End If
 
                 ' E.g. 5 °C gives 9.0 °F. The range 1.8 to 18 matches 1 to 10 °C.
-                NumericUpDown_Setpoint_Shift_value3 = NumericUpDown_Setpoint_Shift.Value * 1.8                              'Wert anpassen an andere Einheit
-                SetpointCorrection_old = NumericUpDown_Setpoint_Shift_value3                                        'Wert anpassen an andere Einheit
+                SetpointShiftConverted = NumericUpDown_Setpoint_Shift.Value * 1.8                                           'Wert anpassen an andere Einheit
+                SetpointCorrection_old = SetpointShiftConverted                                                     'Wert anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Maximum = 18                                                                     'Maximum anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Minimum = 1.8                                                                     'Minimum anpassen an andere Einheit
 
@@ -358,7 +358,7 @@ Partial Public Class Form3
             Label12.Refresh()
             ' Assigned last, after the new limits, decimals and step are in place, so the
             ' converted value is not clamped by the old range.
-            NumericUpDown_Setpoint_Shift.Value = NumericUpDown_Setpoint_Shift_value3
+            NumericUpDown_Setpoint_Shift.Value = SetpointShiftConverted
         End If
 
         ' Runs on every selection, even when the unit text is unchanged.
@@ -400,38 +400,38 @@ Partial Public Class Form3
             End If
         End If
 
-        Dim TempHystTextbox2old As String
-        Dim TempHystTextbox2new As String
+        Dim TempHystText As String
+        Dim TempHystWhole As String
         ' Same step factors and ".0" rule as in the unit handler; the text must match what the
         ' unit change shows.
         If TempUnit = False Then                                    'Wenn Einheit = °C dann true
 
             If DeviceTypeLoad = &H80 Or DeviceTypeLoad = &H81 Or DeviceTypeLoad = &H82 Or DeviceTypeLoad = &H83 Or DeviceTypeLoad = &HFE Then
-                TempHystTextbox2old = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 1)
-                TempHystTextbox2new = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 0)
+                TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 1)
+                TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16, 0)
             Else
-                TempHystTextbox2old = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 1)
-                TempHystTextbox2new = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 0)
+                TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 1)
+                TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392, 0)
             End If
-            If TempHystTextbox2old = TempHystTextbox2new Then
-                TextBox2.Text = TempHystTextbox2old & ".0°C"
+            If TempHystText = TempHystWhole Then
+                TextBox2.Text = TempHystText & ".0°C"
             Else
-                TextBox2.Text = TempHystTextbox2old & "°C"
+                TextBox2.Text = TempHystText & "°C"
             End If
         Else
 
             If DeviceTypeLoad = &H80 Or DeviceTypeLoad = &H81 Or DeviceTypeLoad = &H82 Or DeviceTypeLoad = &H83 Or DeviceTypeLoad = &HFE Then
-                TempHystTextbox2old = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 1)
-                TempHystTextbox2new = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 0)
+                TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 1)
+                TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.16 * 1.8, 0)
             Else
-                TempHystTextbox2old = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 1)
-                TempHystTextbox2new = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 0)
+                TempHystText = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 1)
+                TempHystWhole = Math.Round(NumericUpDown_Hysterese_Temp.Value * 0.1568627450980392 * 1.8, 0)
             End If
 
-            If TempHystTextbox2old = TempHystTextbox2new Then
-                TextBox2.Text = TempHystTextbox2old & ".0°F"
+            If TempHystText = TempHystWhole Then
+                TextBox2.Text = TempHystText & ".0°F"
             Else
-                TextBox2.Text = TempHystTextbox2old & "°F"
+                TextBox2.Text = TempHystText & "°F"
             End If
         End If
 
@@ -472,19 +472,19 @@ Partial Public Class Form3
         End If
 
 
-        Dim TempHystTextbox3old As String
-        Dim TempHystTextbox3new As String
+        Dim HumiHystText As String
+        Dim HumiHystWhole As String
         ' 0.4 %rH per step, e.g. 10 steps = 4, shown as "4.0 %rH". Only the comparison value is
         ' rounded, not the displayed one.
-        TempHystTextbox3old = (NumericUpDown_Hysterese_Humi.Value * 0.4)
-        TempHystTextbox3new = Math.Round(NumericUpDown_Hysterese_Humi.Value * 0.4, 0)
+        HumiHystText = (NumericUpDown_Hysterese_Humi.Value * 0.4)
+        HumiHystWhole = Math.Round(NumericUpDown_Hysterese_Humi.Value * 0.4, 0)
 
-        If TempHystTextbox3old = TempHystTextbox3new Then
-            TextBox3.Text = TempHystTextbox3old & ".0 %rH"  'Rundung
+        If HumiHystText = HumiHystWhole Then
+            TextBox3.Text = HumiHystText & ".0 %rH"  'Rundung
 
         Else
 
-            TextBox3.Text = TempHystTextbox3old & " %rH"    'Rundung
+            TextBox3.Text = HumiHystText & " %rH"    'Rundung
         End If
 
         Scheduler.Start()

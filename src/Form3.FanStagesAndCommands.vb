@@ -616,18 +616,18 @@ Partial Public Class Form3
     ''' </summary>
     Private Sub CommunicationPort_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles CommunicatonPort.DataReceived
 
-        Dim line As Integer = 0
+        Dim ByteIndex As Integer = 0
 
         If CommunicatonPort.BytesToRead = 16 Then
 
-            While line < 16
+            While ByteIndex < 16
 
-                ReceiveValues(line) = CByte(CommunicatonPort.ReadByte())
-                line = line + 1
+                ReceiveValues(ByteIndex) = CByte(CommunicatonPort.ReadByte())
+                ByteIndex = ByteIndex + 1
 
             End While
 
-            line = 0
+            ByteIndex = 0
 
 
             ' Byte 2 gives the reply type and so picks the next STATEMACHINE state. &H66 is
@@ -696,7 +696,7 @@ Partial Public Class Form3
             CommunicatonPort.DiscardInBuffer()
 
         End If
-        line = 0
+        ByteIndex = 0
 
 
     End Sub

@@ -253,17 +253,17 @@ Partial Public Class Form3
     ''' </summary>
     Private Sub SearchPort_DataReceived(sender As System.Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SearchPort.DataReceived
 
-        Dim loop1 As Integer = 0
+        Dim ByteIndex As Integer = 0
 
         ' The frame is read only when exactly 16 bytes are buffered. With fewer bytes, the next
         ' DataReceived event checks again. With more, the whole buffer is discarded, so a later
         ' frame starts from an empty buffer.
         If SearchPort.BytesToRead = 16 Then
-            While loop1 < 16
-                ReceiveValuesBackground(loop1) = SearchPort.ReadByte()
-                loop1 = loop1 + 1
+            While ByteIndex < 16
+                ReceiveValuesBackground(ByteIndex) = SearchPort.ReadByte()
+                ByteIndex = ByteIndex + 1
             End While
-            loop1 = 0
+            ByteIndex = 0
             ' Only byte index 2 of the frame is checked. When it is &H10, the poll timeout counter
             ' stops and PollDeviceMerker is cleared for the polling side.
             If ReceiveValuesBackground(2) = &H10 Then
@@ -275,7 +275,7 @@ Partial Public Class Form3
             SearchPort.DiscardInBuffer()
 
         End If
-        loop1 = 0
+        ByteIndex = 0
     End Sub
 
     Public Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
@@ -579,7 +579,7 @@ Partial Public Class Form3
                 If PrintDialog1.ShowDialog() = DialogResult.OK Then
                     ' Open the file to print as a StreamReader.
                     Dim OpenString As String = OpenFileDialog1.FileName
-                    Dim name_copy As Integer = PrintDialog1.PrinterSettings.Copies
+                    Dim Copies As Integer = PrintDialog1.PrinterSettings.Copies
                     ' PrintPage reads from fileToPrint, so the reader must be open before Print
                     ' and may be closed only after Print returns.
                     fileToPrint = New System.IO.StreamReader(OpenString)
@@ -587,7 +587,7 @@ Partial Public Class Form3
 
                     ' The copy count chosen in the print dialog is passed to the document that
                     ' actually prints.
-                    PrintDocument1.PrinterSettings.Copies = name_copy
+                    PrintDocument1.PrinterSettings.Copies = Copies
                     Try
                         PrintDocument1.Print()
                     Finally
@@ -601,17 +601,17 @@ Partial Public Class Form3
 
             ' The parameter text is written to a temporary file so the same file-based PrintPage
             ' routine can print it.
-            Me.Name = "C:\Program Files (x86)\Dornevia\SR06LCD\TEMP\druck.txt"
+            Dim TempFileName As String = "C:\Program Files (x86)\Dornevia\SR06LCD\TEMP\druck.txt"
 
-            My.Computer.FileSystem.WriteAllText(Me.Name, "Device-Type:      " & Label5.Text & Environment.NewLine & Environment.NewLine & textmitheader, False)
+            My.Computer.FileSystem.WriteAllText(TempFileName, "Device-Type:      " & Label5.Text & Environment.NewLine & Environment.NewLine & textmitheader, False)
 
             If PrintDialog1.ShowDialog() = DialogResult.OK Then
                 ' Open the file to print as a StreamReader.
-                Dim name_copy As Integer = PrintDialog1.PrinterSettings.Copies
-                fileToPrint = New StreamReader(Me.Name)
+                Dim Copies As Integer = PrintDialog1.PrinterSettings.Copies
+                fileToPrint = New StreamReader(TempFileName)
                 printFont = New System.Drawing.Font("Lucida Console", 10)
 
-                PrintDocument1.PrinterSettings.Copies = name_copy
+                PrintDocument1.PrinterSettings.Copies = Copies
                 Try
                     PrintDocument1.Print()
                 Finally
@@ -619,7 +619,7 @@ Partial Public Class Form3
                 End Try
             End If
             ' The temporary file is deleted whether the print dialog was confirmed or cancelled.
-            My.Computer.FileSystem.DeleteFile(Me.Name)
+            My.Computer.FileSystem.DeleteFile(TempFileName)
 
 
         End If

@@ -502,16 +502,16 @@ Public Module Modul_DeviceTypes
         ' Eigenschaften ein- oder ausblenden, abhängig vom Devicetyp end
         '###################################################################
 
-        Dim tmp As Integer
+        Dim FirmwareDigit As Integer
 
         ' Firmware is shown as two nibbles of the low byte joined by a dot, e.g. &H21 shows as
         ' "2.1". The division is exact because the masked value is a multiple of 16.
-        tmp = (FirmwareVersion And &HF0)
-        tmp = tmp / &H10
-        Form3.TextBox5.Text = CStr(tmp)
+        FirmwareDigit = (FirmwareVersion And &HF0)
+        FirmwareDigit = FirmwareDigit / &H10
+        Form3.TextBox5.Text = CStr(FirmwareDigit)
         Form3.TextBox5.AppendText(".")
-        tmp = (FirmwareVersion And &HF)
-        Form3.TextBox5.AppendText(CStr(tmp))
+        FirmwareDigit = (FirmwareVersion And &HF)
+        Form3.TextBox5.AppendText(CStr(FirmwareDigit))
 
         ' Without a connection the firmware label stays empty, though TextBox5 still shows the
         ' version.

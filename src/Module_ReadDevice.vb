@@ -203,15 +203,15 @@ Module Module_ReadDevice
                     ' The rH 2T+ is handled like type 128 from here on.
                     DeviceTypeLoad = 128
             End Select
-            Dim Check As Integer
-            Check = FirmwareVersion And &HF0 'Maskieren beider Halbbytes
+            Dim FirmwareDigit As Integer
+            FirmwareDigit = FirmwareVersion And &HF0 'Maskieren beider Halbbytes
             ' The mask leaves a multiple of 16, so the division is exact. For example, firmware
             ' &H23 is shown as "2.3".
-            Check = Check / 16
-            Form3.TextBox5.Text = Check
+            FirmwareDigit = FirmwareDigit / 16
+            Form3.TextBox5.Text = FirmwareDigit
             Form3.TextBox5.AppendText(".")
-            Check = FirmwareVersion And &HF
-            Form3.TextBox5.AppendText(Check)
+            FirmwareDigit = FirmwareVersion And &HF
+            Form3.TextBox5.AppendText(FirmwareDigit)
             Form3.Label_FirmwareVersion.Text = Form3.TextBox5.Text
             ' Below firmware &H20 the two labels are placed 20 pixels higher.
             If FirmwareVersion < &H20 Then

@@ -84,11 +84,11 @@ Module WriteConfig
             End If
             If CheckSum = ReceiveValues(0) Then
                 Dim CountReadByte As Integer
-                Dim DaybyteValueError As Boolean = 1
+                Dim ReplyMatchesFrame As Boolean = True
                 For CountReadByte = 0 To 15
                     ' Compares against the sent frame mirrored, to match the reversed storage.
                     If ReceiveValues(CountReadByte) <> SendKalib(15 - CountReadByte) Then
-                        DaybyteValueError = 0
+                        ReplyMatchesFrame = False
                         Exit For
                     End If
                 Next
