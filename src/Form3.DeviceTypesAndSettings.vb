@@ -1,6 +1,5 @@
 Imports System.Drawing.Imaging
 Imports System.Drawing.Bitmap
-Imports Gma.UserActivityMonitorDemo
 
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
@@ -193,7 +192,7 @@ Partial Public Class Form3
             Dim MessageText As String = "Gerät verbunden, ändern des Gerätetyps nicht möglich"
             Dim MessageStyle As MsgBoxStyle = MsgBoxStyle.Exclamation
             Dim MessageTitle As String = "Gerät verbunden"
-            Dim index As MsgBoxResult = MsgBox(MessageText, MessageStyle, MessageTitle)
+            MsgBox(MessageText, MessageStyle, MessageTitle)
 
             DeviceTypeManual = 0
         End If
@@ -264,14 +263,14 @@ Partial Public Class Form3
                 ' Convert before changing Minimum/Maximum, because lowering Maximum to 10 clamps
                 ' the current °F value. The converted number is held in a local and assigned at
                 ' the end. E.g. 9.0 °F gives 5 °C.
-                SetpointShiftConverted = (NumericUpDown_Setpoint_Shift.Value * 1 / 1.8)                                       'Wert anpassen an andere Einheit
+                SetpointShiftConverted = (NumericUpDown_Setpoint_Shift.Value / 1.8)                                       'Wert anpassen an andere Einheit
                 SetpointCorrection_old = SetpointShiftConverted                                                               'Wert anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Maximum = 10                                                                     'Maximum anpassen an andere Einheit
                 NumericUpDown_Setpoint_Shift.Minimum = 1                                                                      'Minimum anpassen an andere Einheit
 
                 ' Read into an Integer, so the value is rounded to a whole number. It is then
                 ' written back after the 15 to 30 limits are set.
-                Dim Basesetpoint_old1 As Integer = NumericUpDown_Basesetpoint.Value * 1                                       'Wert anpassen an andere Einheit
+                Dim Basesetpoint_old1 As Integer = NumericUpDown_Basesetpoint.Value                                           'Wert anpassen an andere Einheit
                 Basesetpoint_old = Basesetpoint_old1                                                                          'Wert anpassen an andere Einheit
                 NumericUpDown_Basesetpoint.Maximum = 30                                                                       'Maximum anpassen an andere Einheit
                 NumericUpDown_Basesetpoint.Minimum = 15                                                                       'Minimum anpassen an andere Einheit

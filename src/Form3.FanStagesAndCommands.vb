@@ -464,7 +464,7 @@ Partial Public Class Form3
             ' For example, an offset of -0.15686 gives -6, which is stored as &HFA (250).
             If dnub_offset < 0 Then
                 KalibValue = CInt(dnub_offset * -1)
-                KalibValue = CInt(KalibValue - 1)
+                KalibValue = KalibValue - 1
                 KalibValue = Not KalibValue
                 KalibValue = KalibValue And &HFF
             Else : KalibValue = dnub_offset
@@ -506,8 +506,6 @@ Partial Public Class Form3
     ''' </summary>
     Public Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        Dim Testvariable As Integer = 0
-
         ' Clears the 16-byte background receive buffer left from the previous search.
         Array.Clear(ReceiveValuesBackground, 0, 16)
 
@@ -531,14 +529,8 @@ Partial Public Class Form3
 
 
         End If
-        Testvariable = 0
         TimeoutGlobal = 0
         Do Until PollDeviceMerker = False Or TimeoutGlobal >= 3
-
-            If Testvariable < 32000 Then
-                Testvariable += 1
-            Else : Testvariable = 0
-            End If
 
             ' On cancel it returns before STATEMACHINE is touched, so the connection state stays
             ' as it was.

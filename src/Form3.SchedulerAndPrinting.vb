@@ -322,30 +322,30 @@ Partial Public Class Form3
                 Dim tempGerundet As String
 
                 'Untere Temp
-                tempWert = NumericUpDown_Basesetpoint.Value * 1.8 + 32 - Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value)
-                tempGerundet = Math.Round(NumericUpDown_Basesetpoint.Value * 1.8 + 32 - Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value), 0)
+                tempWert = NumericUpDown_Basesetpoint.Value * 1.8 + 32 - NumericUpDown_Setpoint_Shift.Value
+                tempGerundet = Math.Round(NumericUpDown_Basesetpoint.Value * 1.8 + 32 - NumericUpDown_Setpoint_Shift.Value, 0)
                 ' A whole-number result gets ".0" appended, so "65" shows as "65.0" like the
                 ' fractional values with one decimal. A fractional result is shown as computed.
                 If tempWert = tempGerundet Then
-                    untereTemp = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32 - Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value)) & ".0"
+                    untereTemp = NumericUpDown_Basesetpoint.Value * 1.8 + 32 - NumericUpDown_Setpoint_Shift.Value & ".0"
                 Else
-                    untereTemp = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32 - Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value))
+                    untereTemp = NumericUpDown_Basesetpoint.Value * 1.8 + 32 - NumericUpDown_Setpoint_Shift.Value
                 End If
 
                 'Obere Temp
-                tempWert = NumericUpDown_Basesetpoint.Value * 1.8 + 32 + Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value)
-                tempGerundet = Math.Round(NumericUpDown_Basesetpoint.Value * 1.8 + 32 + Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value), 0)
+                tempWert = NumericUpDown_Basesetpoint.Value * 1.8 + 32 + NumericUpDown_Setpoint_Shift.Value
+                tempGerundet = Math.Round(NumericUpDown_Basesetpoint.Value * 1.8 + 32 + NumericUpDown_Setpoint_Shift.Value, 0)
                 If tempWert = tempGerundet Then
-                    obereTemp = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32 + Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value)) & ".0"
+                    obereTemp = NumericUpDown_Basesetpoint.Value * 1.8 + 32 + NumericUpDown_Setpoint_Shift.Value & ".0"
                 Else
-                    obereTemp = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32 + Convert.ToDouble(NumericUpDown_Setpoint_Shift.Value))
+                    obereTemp = NumericUpDown_Basesetpoint.Value * 1.8 + 32 + NumericUpDown_Setpoint_Shift.Value
                 End If
 
                 TextBox1.Text = untereTemp & "°F  ...  " & obereTemp & "°F"
                 If DeviceTypeLoad = &H7D Then
 
                 Else
-                    SetpointText.Text = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32)
+                    SetpointText.Text = NumericUpDown_Basesetpoint.Value * 1.8 + 32
                 End If
             End If
         ElseIf ComboBox_Setpoint_Type.Text = " relative" Then
@@ -360,7 +360,7 @@ Partial Public Class Form3
                 If DeviceTypeLoad = &H7D Then
 
                 Else
-                    SetpointText.Text = Convert.ToDouble(NumericUpDown_Basesetpoint.Value * 1.8 + 32)
+                    SetpointText.Text = NumericUpDown_Basesetpoint.Value * 1.8 + 32
                 End If
                 ' Only shifts of 9 and 18 get a ".0" suffix. Any other shift is shown exactly as
                 ' the control holds it.

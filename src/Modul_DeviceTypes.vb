@@ -335,7 +335,7 @@ Public Module Modul_DeviceTypes
         ' copies. A shift of 7 lies inside both the °C limits (1 to 10) and the °F limits (1.8 to
         ' 18), so the assignment cannot be out of range.
         If DeviceTypeLoad = &H7D Then
-            Form3.SetpointText.Text = CStr(68)
+            Form3.SetpointText.Text = "68"
             Form3.SetpointText.Enabled = False
             Form3.NumericUpDown_Basesetpoint.Visible = False
             Form3.NumericUpDown_Setpoint_Shift.Value = 7

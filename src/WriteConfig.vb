@@ -222,7 +222,7 @@ Module WriteConfig
                     ChecksumType_old = ChecksumType
                     AutoOcc_old = AutoOcc
 
-                    DisplayDelay = CInt(ReceiveValues(5))
+                    DisplayDelay = ReceiveValues(5)
                     DisplayState = (ReceiveValues(11) And &H8) >> 3
 
                     ' A high nibble of 0 is treated the same as 2.
@@ -240,8 +240,8 @@ Module WriteConfig
                     DSPToggleValues_old = DSPToggleValues
                     ShowOCCSymbol_old = ShowOCCSymbol
 
-                    Basesetpoint = CInt(ReceiveValues(9))
-                    SetpointCorrection = CSng(ReceiveValues(8))
+                    Basesetpoint = ReceiveValues(9)
+                    SetpointCorrection = ReceiveValues(8)
                     SetpointType = (ReceiveValues(10) And &H2) >> 1
                     TempUnit = ReceiveValues(10) And &H1
                     ' A °F correction comes in Celsius steps, as in Config_Read_Ready.
