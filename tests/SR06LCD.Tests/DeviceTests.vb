@@ -2,8 +2,8 @@ Imports System.IO
 Imports SR06LCD_Konfigurationssoftware
 Imports Xunit
 
-''' <summary>The jobs run against the simulated device (jobs 2 to 10), and the frame rules they rest
-''' on.</summary>
+''' <summary>Connect, device watch, read, write, reset, defaults, shipping mode and factory mode
+''' against the simulated device, and the frame rules they rest on.</summary>
 Public Class DeviceTests
 
     Private Const Device2T As String = "0 51 0180A1B2"

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports SR06LCD_Konfigurationssoftware
 Imports Xunit
 
-''' <summary>Editing the settings after a connect to the simulated device (job 12).</summary>
+''' <summary>Editing the settings after a connect to the simulated device.</summary>
 Public Class EditingTests
 
     Private Shared Function Connected(DeviceType As Integer) As Running

@@ -2,7 +2,7 @@ Imports System.IO
 Imports SR06LCD_Konfigurationssoftware
 Imports Xunit
 
-''' <summary>Save, load and print parameters from the File menu (jobs 13 to 16).</summary>
+''' <summary>Save, load and print parameters from the File menu.</summary>
 Public Class FileTests
 
     Private Shared ReadOnly Projects As String = Path.GetFullPath("C:/Program Files (x86)/Dornevia/SR06LCD/Projects")

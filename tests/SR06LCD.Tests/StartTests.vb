@@ -1,7 +1,7 @@
 Imports SR06LCD_Konfigurationssoftware
 Imports Xunit
 
-''' <summary>Start, Find COM Port, Device Type menu, help and exit (jobs 1, 2, 11, 17, 18).</summary>
+''' <summary>Start, Find COM Port, Device Type menu, help and exit.</summary>
 Public Class StartTests
 
     <Fact>
