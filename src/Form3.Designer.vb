@@ -137,7 +137,7 @@ Partial Class Form3
         Me.Label33 = New System.Windows.Forms.Label()
         Me.TextBox5 = New System.Windows.Forms.TextBox()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
-        Me.CommunicatonPort = New System.IO.Ports.SerialPort(Me.components)
+        Me.CommunicationPort = New System.IO.Ports.SerialPort(Me.components)
         Me.Scheduler = New System.Windows.Forms.Timer(Me.components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)

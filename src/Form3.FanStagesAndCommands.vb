@@ -500,7 +500,7 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Runs on a worker thread. It swaps the serial link from CommunicatonPort to SearchPort and
+    ''' Runs on a worker thread. It swaps the serial link from CommunicationPort to SearchPort and
     ''' sends ReadIDByteArray. It then waits until PollDeviceMerker is cleared or TimeoutGlobal
     ''' reaches 3; both are changed outside this method.
     ''' </summary>
@@ -509,9 +509,9 @@ Partial Public Class Form3
         ' Clears the 16-byte background receive buffer left from the previous search.
         Array.Clear(ReceiveValuesBackground, 0, 16)
 
-        If CommunicatonPort.IsOpen = True Then
+        If CommunicationPort.IsOpen = True Then
 
-            CommunicatonPort.Close()
+            CommunicationPort.Close()
             SearchPort.Open()
 
         ElseIf SearchPort.IsOpen = False Then
@@ -606,15 +606,15 @@ Partial Public Class Form3
     ''' bytes. With fewer bytes buffered nothing is read and a later event handles them; with more,
     ''' the whole input buffer is dropped.
     ''' </summary>
-    Private Sub CommunicationPort_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles CommunicatonPort.DataReceived
+    Private Sub CommunicationPort_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles CommunicationPort.DataReceived
 
         Dim ByteIndex As Integer = 0
 
-        If CommunicatonPort.BytesToRead = 16 Then
+        If CommunicationPort.BytesToRead = 16 Then
 
             While ByteIndex < 16
 
-                ReceiveValues(ByteIndex) = CByte(CommunicatonPort.ReadByte())
+                ReceiveValues(ByteIndex) = CByte(CommunicationPort.ReadByte())
                 ByteIndex = ByteIndex + 1
 
             End While
@@ -683,9 +683,9 @@ Partial Public Class Form3
 
             End If
 
-        ElseIf CommunicatonPort.BytesToRead > 16 Then
+        ElseIf CommunicationPort.BytesToRead > 16 Then
 
-            CommunicatonPort.DiscardInBuffer()
+            CommunicationPort.DiscardInBuffer()
 
         End If
         ByteIndex = 0

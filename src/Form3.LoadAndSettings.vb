@@ -62,8 +62,8 @@ Partial Public Class Form3
         If SearchPort.IsOpen Then
             SearchPort.Close()
         End If
-        If CommunicatonPort.IsOpen Then
-            CommunicatonPort.Close()
+        If CommunicationPort.IsOpen Then
+            CommunicationPort.Close()
         End If
         ' Application.Exit closes this form again; Mono does not stop that recursion itself.
         If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
@@ -73,8 +73,8 @@ Partial Public Class Form3
         If SearchPort.IsOpen Then
             SearchPort.Close()
         End If
-        If CommunicatonPort.IsOpen Then
-            CommunicatonPort.Close()
+        If CommunicationPort.IsOpen Then
+            CommunicationPort.Close()
         End If
         Application.Exit()
     End Sub

@@ -251,8 +251,8 @@ Partial Public Class Form3
             SearchPort.Close()
         End If
 
-        If (CommunicatonPort.IsOpen) Then
-            CommunicatonPort.Close()
+        If (CommunicationPort.IsOpen) Then
+            CommunicationPort.Close()
         End If
 
         Application.Exit()

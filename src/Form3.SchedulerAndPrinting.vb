@@ -18,7 +18,7 @@ Partial Public Class Form3
                     ' Both ports get identical settings: 9600 baud, 8 data bits, no parity, one
                     ' stop bit, 500 ms timeouts. The polling side and the command side must agree
                     ' on the line format.
-                    With CommunicatonPort
+                    With CommunicationPort
                         .PortName = MyComPort
                         .BaudRate = 9600
                         .DataBits = 8
@@ -160,7 +160,7 @@ Partial Public Class Form3
                 ' Both ports are closed here because state 2 assigns PortName, and SerialPort
                 ' rejects a PortName change while the port is open.
                 SearchPort.Close()
-                CommunicatonPort.Close()
+                CommunicationPort.Close()
                 TabControl1.Visible = False
 
             Case 15                     'Repeat Factory Reset

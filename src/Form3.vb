@@ -63,7 +63,7 @@ Partial Public Class Form3
     ''' SerialPort raises DataReceived and ErrorReceived on a secondary thread. Handlers on this
     ''' field must marshal to the UI thread before they read or set controls.
     ''' </summary>
-    Friend WithEvents CommunicatonPort As System.IO.Ports.SerialPort
+    Friend WithEvents CommunicationPort As System.IO.Ports.SerialPort
     ''' <summary>
     ''' Windows Forms timers tick on the UI thread. Their Tick handlers never overlap each other or
     ''' other UI events, and a slow handler stalls the window for as long as it runs.

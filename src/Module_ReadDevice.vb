@@ -5,26 +5,26 @@ Module Module_ReadDevice
         ' checksum tests.
         Array.Clear(ReceiveValues, 0, 16)
         Form3.SearchPort.Close()
-        Form3.CommunicatonPort.Close()
+        Form3.CommunicationPort.Close()
         ' SerialPort.Open throws if the port is already open, so the port is closed first.
-        Form3.CommunicatonPort.Open()
-        If Form3.CommunicatonPort.IsOpen Then
+        Form3.CommunicationPort.Open()
+        If Form3.CommunicationPort.IsOpen Then
             ' Leftover input is dropped so the next bytes read belong to the reply to this
             ' command.
-            Form3.CommunicatonPort.DiscardInBuffer()
+            Form3.CommunicationPort.DiscardInBuffer()
             ' Only values 1 to 6 send anything. Any other value opens the port and writes nothing.
             If Command = 1 Then
-                Form3.CommunicatonPort.Write(ReadIDByteArray, 0, ReadIDByteArray.Length)
+                Form3.CommunicationPort.Write(ReadIDByteArray, 0, ReadIDByteArray.Length)
             ElseIf Command = 2 Then
-                Form3.CommunicatonPort.Write(ReadConfigByteArray, 0, ReadConfigByteArray.Length)
+                Form3.CommunicationPort.Write(ReadConfigByteArray, 0, ReadConfigByteArray.Length)
             ElseIf Command = 3 Then
-                Form3.CommunicatonPort.Write(SendValues, 0, SendValues.Length)
+                Form3.CommunicationPort.Write(SendValues, 0, SendValues.Length)
             ElseIf Command = 4 Then
-                Form3.CommunicatonPort.Write(ResetByteArray, 0, ResetByteArray.Length)
+                Form3.CommunicationPort.Write(ResetByteArray, 0, ResetByteArray.Length)
             ElseIf Command = 5 Then
-                Form3.CommunicatonPort.Write(SendShipping, 0, SendShipping.Length)
+                Form3.CommunicationPort.Write(SendShipping, 0, SendShipping.Length)
             ElseIf Command = 6 Then
-                Form3.CommunicatonPort.Write(SendKalib, 0, SendKalib.Length)
+                Form3.CommunicationPort.Write(SendKalib, 0, SendKalib.Length)
             End If
 
 
@@ -37,7 +37,7 @@ Module Module_ReadDevice
         Dim Ports() As String = System.IO.Ports.SerialPort.GetPortNames()
 
         Form3.SearchPort.Close()
-        Form3.CommunicatonPort.Close()
+        Form3.CommunicationPort.Close()
         Form3.ProgressBar1.Maximum = Ports.Length
         Form3.ProgressBar1.Value = 0
         For Each PortName As String In Ports

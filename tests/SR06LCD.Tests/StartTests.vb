@@ -80,7 +80,7 @@ Public Class StartTests
                 Case "Close" : App.Run(Sub() App.Form.Close())
             End Select
             Assert.True(App.Ended)
-            Assert.False(App.Form.SearchPort.IsOpen Or App.Form.CommunicatonPort.IsOpen)
+            Assert.False(App.Form.SearchPort.IsOpen Or App.Form.CommunicationPort.IsOpen)
         End Using
     End Sub
 
