@@ -17,7 +17,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -42,7 +42,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -61,7 +61,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -82,7 +82,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -103,7 +103,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -124,7 +124,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -145,7 +145,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 
@@ -168,7 +168,7 @@ Partial Public Class Form3
             DeviceTypeLoad = DeviceTypeManual
 
             Call Load_Startup_Defaultparameter()                 'Defaultparameter laden
-            Call Device_Types_Manuel()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
+            Call Device_Types_Manual()                           'Invoke Form 1 Checkbox deaktivieren => aktivieren
 
             TabControl1.Visible = True                          'Controls aktivieren
 

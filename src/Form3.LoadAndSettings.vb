@@ -503,14 +503,14 @@ Partial Public Class Form3
         End If
     End Sub
     ''' <summary>
-    ''' The 4T models use Device_Types_Manuel instead of Device_Types_Load.
+    ''' The 4T models use Device_Types_Manual instead of Device_Types_Load.
     ''' </summary>
     Private Sub SR06LCD4TTyp1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SR06LCD4TTyp1ToolStripMenuItem.Click
         DeviceTypeManual = 1
         If ConnectedMerker = False Then
             DeviceTypeLoad = DeviceTypeManual
             Load_Startup_Defaultparameter()
-            Device_Types_Manuel()
+            Device_Types_Manual()
             TabControl1.Visible = True
             Label5.Text = "SR06 LCD 4T Typ1"
             PictureBox3.BackgroundImage = My.Resources.SR06_LCD_4T_Typ1
@@ -525,7 +525,7 @@ Partial Public Class Form3
         If ConnectedMerker = False Then
             DeviceTypeLoad = DeviceTypeManual
             Load_Startup_Defaultparameter()
-            Device_Types_Manuel()
+            Device_Types_Manual()
             TabControl1.Visible = True
             Label5.Text = "SR06 LCD 4T Typ2"
             PictureBox3.BackgroundImage = My.Resources.SR06_LCD_4T_Typ2

@@ -81,7 +81,7 @@ Partial Public Class Form3
             Case 6
                 Config_Read_Ready()
 
-                Device_Types_Manuel()
+                Device_Types_Manual()
                 ReadOutComplete = True
                 ConnectedMerker = True
                 STATEMACHINE = 1

@@ -356,7 +356,7 @@ Public Module Modul_DeviceTypes
     ''' version and takes the change snapshot. Visibility rules follow DeviceTypeLoad as in
     ''' Device_Types_Load.
     ''' </summary>
-    Public Sub Device_Types_Manuel()
+    Public Sub Device_Types_Manual()
 
         ' Defaults are written to the controls only. WakeUp, Heartbeat and the hysteresis
         ' variables keep their values, and those values go into the snapshot.
